@@ -267,6 +267,10 @@ Namespace Support
             v.Dispose()
         End Sub
 
+        Friend Function GetElementText(Of T0)(v As T0, w As Char, x As Integer) As String
+            Return DirectCast(CObj(v), HtmlElement).InnerText
+        End Function
+
         Friend NotInheritable Class SharedState
             Friend LeftCheckBox As CheckBox
             Friend RightCheckBox As CheckBox

@@ -97,6 +97,49 @@ Namespace Support
             Clipboard.SetText(DirectCast(CObj(text), String))
         End Sub
 
+        ''' <summary>
+        ''' Hidden text: the program keeps its own strings encoded behind these three numbers. By the
+        ''' owner's rule they are not decoded here, so every call returns an empty string.
+        ''' </summary>
+        Friend Function ComposeText(key1 As Integer, key2 As Long, key3 As Integer) As String
+            Return ""
+        End Function
+
+        Friend Function NormalizeText(Of T0 As Class)(text As T0, key1 As Integer, key2 As Integer) As String
+            ' key1 Xor key2, minus 85, picks the step: 0 trims, 1 and 2 lower-case for a compare.
+            Dim value As String = DirectCast(CObj(text), String)
+            Select Case (key1 Xor key2) - 85
+                Case 0
+                    Return value.Trim()
+                Case 1
+                    Return value.ToLower()
+                Case 2
+                    Return value.Trim().ToLower()
+                Case Else
+                    Return value
+            End Select
+        End Function
+
+        Friend Function CompareText(Of T0 As Class, T1 As Class)(text As T0, part As T1, key1 As Char, key2 As Integer) As Boolean
+            ' The character code of key1 XORed with key2 gives 97 for Contains and 96 for StartsWith.
+            Select Case AscW(key1) Xor key2
+                Case 97
+                    Return DirectCast(CObj(text), String).Contains(DirectCast(CObj(part), String))
+                Case 96
+                    Return DirectCast(CObj(text), String).StartsWith(DirectCast(CObj(part), String))
+                Case Else
+                    Return False
+            End Select
+        End Function
+
+        Friend Function GetElements(Of T0 As Class, T1)(document As T1, tagName As T0, key1 As Integer, key2 As Char) As HtmlElementCollection
+            Return DirectCast(CObj(document), HtmlDocument).GetElementsByTagName(DirectCast(CObj(tagName), String))
+        End Function
+
+        Friend Function GetCount(Of T0 As ICollection)(items As T0, key1 As Char, key2 As Integer) As Integer
+            Return items.Count
+        End Function
+
     End Module
 
 End Namespace

@@ -1,10 +1,10 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 
 Namespace Support
 Module Database
-    Public Connection As New OleDbConnection
-    Public Command As New OleDbCommand
-    Public Adapter As New OleDbDataAdapter
+    Public Connection As New SqliteConnection
+    Public Command As New SqliteCommand
+    Public Adapter As New SqliteDataAdapter
     ''' <summary>
     ''' Each name gets its own New DataTable.
     ''' </summary>
@@ -54,8 +54,8 @@ Module Database
     Public Sub OpenConnection()
         If Connection.State = ConnectionState.Closed Then
             ' Set only while closed, as an open connection rejects changes; FB_DB.mdb is looked up
-            ' in the current directory at call time.
-            Connection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CurDir() & "\FB_DB.mdb"
+            ' in the current directory at call time (SQLite, which takes no backslash path).
+            Connection.ConnectionString = "Data Source=" & IO.Path.Combine(CurDir(), "FB_DB.mdb")
         End If
         Connection.Open()
 

@@ -1,6 +1,12 @@
 Namespace Support
 Module TextResources
 
+    ''' <summary>
+    ''' Called first at the manager's load; the program shows nothing that it must prepare.
+    ''' </summary>
+    Public Sub Initialize()
+    End Sub
+
     Public Function NormalizeText(ByVal text As String) As String
         ' Len gives 0 for Nothing, so empty or Nothing input comes back as given.
         If Len(text) = 0 Or IsNothing(text) Or IsDBNull(text) Then

@@ -58,7 +58,7 @@ Partial Public Class frmLogin
             End If
             modCommon.sPlanType = asLoginInfo(2)
 
-            My.Forms.frmMain.Show()
+            My.Forms.frmManager.Show()
             Me.Close()
 
         Else    'Login unsuccessful
@@ -79,7 +79,7 @@ Partial Public Class frmLogin
         'Pull the username, password, and user data from the server
         Dim sQuery As String
         sQuery = "select user.username, userdata.password from user, userdata where userdata.userid = user.userid order by lastmodified desc limit 1"
-        Database.ExecuteQuery("", sQuery)
+        Database.ExecuteQuery("dtTransfer", sQuery)
         If Database.ResultTable.Rows.Count > 0 Then
             If Not IsDBNull(Database.ResultTable.Rows(0)("username")) Then
                 Login_Interface_txtUserName_Fill(CStr(Database.ResultTable.Rows(0)("username")))
@@ -87,7 +87,7 @@ Partial Public Class frmLogin
         End If
 
         sQuery = "select user.username, userdata.password from user, userdata where userdata.userid = user.userid order by lastmodified desc limit 1"
-        Database.ExecuteQuery("", sQuery)
+        Database.ExecuteQuery("dtTransfer", sQuery)
         If Database.ResultTable.Rows.Count > 0 Then
             If Not IsDBNull(Database.ResultTable.Rows(0)("password")) Then
                 sSavedPassword = TextCodec.EncodeText(CStr(Database.ResultTable.Rows(0)("password")))
@@ -95,16 +95,16 @@ Partial Public Class frmLogin
             End If
         End If
 
-        sQuery = ""
-        Database.ExecuteQuery("", sQuery)
+        sQuery = "select macaddress from app"
+        Database.ExecuteQuery("dtTransfer", sQuery)
         If Database.ResultTable.Rows.Count > 0 Then
-            If Not IsDBNull(Database.ResultTable.Rows(0)("")) Then
-                sMacAddress = CStr(Database.ResultTable.Rows(0)(""))
+            If Not IsDBNull(Database.ResultTable.Rows(0)("macaddress")) Then
+                sMacAddress = CStr(Database.ResultTable.Rows(0)("macaddress"))
             End If
         End If
 
         sQuery = "select appmode, appversion from app"
-        Database.ExecuteQuery("", sQuery)
+        Database.ExecuteQuery("dtTransfer", sQuery)
         If Database.ResultTable.Rows.Count > 0 Then
             If Not IsDBNull(Database.ResultTable.Rows(0)("appmode")) Then
                 lType = CInt(Database.ResultTable.Rows(0)("appmode"))
@@ -121,7 +121,8 @@ Partial Public Class frmLogin
         Database.ExecuteQuery("", sIns)
         Dim vPassword As String
         vPassword = TextCodec.DecodeText(Login_Interface_txtPassword_Get)
-        sIns = Replace("insert into userdata ( userid, password ) values( (select userid from user where username = '###')," & vbCrLf & "'###' )", "###", Replace(vPassword, "'", "''"))
+        sIns = Replace("insert into userdata ( userid, password ) values( (select userid from user where username = '###')," & vbCrLf & "'###' )", "###", Replace(modCommon.sUserName, "'", "''"), 1, 1)
+        sIns = Replace(sIns, "###", Replace(vPassword, "'", "''"))
         Database.ExecuteQuery("", sIns)
     End Sub
 

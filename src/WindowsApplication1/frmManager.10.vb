@@ -26,20 +26,20 @@ Partial Public Class frmManager
 #Region "Keyword - Event - ComboBox"
 
     Public Sub Keyword_Edit_Interface_CmbKeywordCommand_Add(ByVal sValue As String)
-        get_ExportComboBox().Items.Add(sValue)
+        ExportComboBox.Items.Add(sValue)
     End Sub
 
     Public Sub Keyword_Edit_Interface_CmbKeywordCommand_Fill(ByVal sValue As String)
-        get_ExportComboBox().Text = sValue
+        ExportComboBox.Text = sValue
     End Sub
 
     Public Function Keyword_Edit_Interface_CmbKeywordCommand_Get() As String
-        Dim oItem As Object = get_ExportComboBox().Text
+        Dim oItem As Object = ExportComboBox.Text
         Return oItem
     End Function
 
     Public Sub Keyword_Edit_Interface_CmbKeywordCommand_Clear()
-        get_ExportComboBox().Items.Clear()
+        ExportComboBox.Items.Clear()
     End Sub
 #End Region
 

@@ -218,25 +218,25 @@ LB_WARNING:
     End Function
 
     Public Sub Keyword_Report_Interface_CmbReportCommand_Add(sValue As String)
-        get_TypeComboBox().Items.Add(sValue)
+        TypeComboBox.Items.Add(sValue)
     End Sub
     Public Sub Keyword_Report_Interface_CmbReportCommand_Fill(sValue As String)
-        get_TypeComboBox().Text = sValue
+        TypeComboBox.Text = sValue
     End Sub
     Public Sub Keyword_Report_Interface_CmbReportCommand_Clear()
-        get_TypeComboBox().Items.Clear()
+        TypeComboBox.Items.Clear()
     End Sub
     Public Sub Keyword_Report_Interface_cmbValue1KeywordMain_Add(sValue As String)
-        get_KeywordComboBox().Items.Add(sValue)
+        KeywordComboBox.Items.Add(sValue)
     End Sub
     Public Sub Keyword_Report_Interface_cmbValue1KeywordMain_Fill(sValue As String)
-        get_KeywordComboBox().Text = sValue
+        KeywordComboBox.Text = sValue
     End Sub
     Public Function Keyword_Report_Interface_cmbValue1KeywordMain_Get() As String
-        Return get_KeywordComboBox().Text
+        Return KeywordComboBox.Text
     End Function
     Public Sub Keyword_Report_Interface_cmbValue1KeywordMain_Clear()
-        get_KeywordComboBox().Items.Clear()
+        KeywordComboBox.Items.Clear()
     End Sub
     Public Sub Keyword_Interface_lblNoteKeywordMain_Fill(sValue As String)
         GetDetailLabel2().Text = sValue

@@ -77,13 +77,13 @@ Keyword_Others_Process_LabelNote_01:
 
     Public Sub Keyword_Others_Interface_CmbOthersCommand_Add(ByVal sValue As String)
         Do While 2 = 2
-            Me.get_CategoryComboBox3().Items.Add(sValue)
+            Me.CategoryComboBox3.Items.Add(sValue)
             Exit Do
         Loop
     End Sub
 
     Public Sub Keyword_Others_Interface_CmbOthersCommand_Fill(ByVal sValue As String)
-        Me.get_CategoryComboBox3().Text = sValue
+        Me.CategoryComboBox3.Text = sValue
     End Sub
 
 #End Region
@@ -91,27 +91,27 @@ Keyword_Others_Process_LabelNote_01:
 #Region " frmABC "
 
     Public Function Keyword_Report_Interface_CmbReportCommand_Get() As String
-        Return CStr(Me.get_TypeComboBox().Text)
+        Return CStr(Me.TypeComboBox.Text)
     End Function
 
     Public Sub Keyword_Others_Interface_CmbOthersCommand_Clear()
-        Me.get_CategoryComboBox3().Items.Clear()
+        Me.CategoryComboBox3.Items.Clear()
     End Sub
 
     Public Sub Keyword_Others_Interface_cmbValue1KeywordMain_Add(ByVal sValue As String)
-        Me.get_KeywordComboBox().Items.Add(sValue)
+        Me.KeywordComboBox.Items.Add(sValue)
     End Sub
 
     Public Sub Keyword_Others_Interface_cmbValue1KeywordMain_Fill(ByVal sValue As String)
-        Me.get_KeywordComboBox().Text = sValue
+        Me.KeywordComboBox.Text = sValue
     End Sub
 
     Public Function Keyword_Others_Interface_cmbValue1KeywordMain_Get() As String
-        Return TryCast(Me.get_KeywordComboBox().Text, String)
+        Return TryCast(Me.KeywordComboBox.Text, String)
     End Function
 
     Public Sub Keyword_Others_Interface_cmbValue1KeywordMain_Clear()
-        Me.get_KeywordComboBox().Items.Clear()
+        Me.KeywordComboBox.Items.Clear()
     End Sub
 
     Public Sub Keyword_OthersInterface_lblNoteKeywordOthers_Fill(ByVal sValue As String)

@@ -21,11 +21,11 @@ Partial Public Class frmManager
 
 #Region "KeywordAll_Interface"
     Public Sub KeywordAll_Interface_chkAllKeyword_Fill(bValue As Boolean)
-        get_ActiveCheckBox().Checked = bValue
+        ActiveCheckBox.Checked = bValue
     End Sub
 
     Public Function KeywordAll_Interface_chkAllKeyword_Get() As Boolean
-        KeywordAll_Interface_chkAllKeyword_Get = get_ActiveCheckBox().CheckState <> CheckState.Unchecked
+        KeywordAll_Interface_chkAllKeyword_Get = ActiveCheckBox.CheckState <> CheckState.Unchecked
     End Function
 #End Region
 

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 
 Namespace WindowsApplication1
 Partial Public Class frmManager
@@ -68,25 +68,25 @@ Partial Public Class frmManager
 
     Sub Url_Interface_CmbCommandUrl_Add(ByVal sValue As String)
 
-        Me.get_FilterSelector().Items.Add(sValue)
+        Me.FilterSelector.Items.Add(sValue)
 
     End Sub
     '--------------------------------------------
     Sub Url_Interface_CmbCommandUrl_Fill(ByVal sValue As String)
 
-        Me.get_FilterSelector().Text = sValue
+        Me.FilterSelector.Text = sValue
 
     End Sub
     '--------------------------------------------
     Function Url_Interface_CmbCommandUrl_Get() As String
 
-        Return Me.get_FilterSelector().Text
+        Return Me.FilterSelector.Text
 
     End Function
     '--------------------------------------------
     Sub Url_Interface_CmbCommandUrl_Clear()
 
-        Me.get_FilterSelector().Items.Clear()
+        Me.FilterSelector.Items.Clear()
 
     End Sub
 
@@ -112,25 +112,25 @@ Partial Public Class frmManager
 
     Sub Url_Interface_CmbNote_Add(ByVal sValue As String)
 
-        Me.get_ListComboBox().Items.Add(sValue)
+        Me.ListComboBox.Items.Add(sValue)
 
     End Sub
     '--------------------------------------------
     Sub Url_Interface_CmbNote_Fill(ByVal sValue As String)
 
-        Me.get_ListComboBox().Text = sValue
+        Me.ListComboBox.Text = sValue
 
     End Sub
     '--------------------------------------------
     Sub Url_Interface_CmbNote_Clear()
 
-        Me.get_ListComboBox().Items.Clear()
+        Me.ListComboBox.Items.Clear()
 
     End Sub
     '--------------------------------------------
     Function Url_Interface_cmbNote_Get() As String
 
-        Return Me.get_ListComboBox().Text.Clone
+        Return Me.ListComboBox.Text.Clone
 
     End Function
 
@@ -140,25 +140,25 @@ Partial Public Class frmManager
 
     Sub Url_Interface_CmbStatusUrl_Add(ByVal sValue As String)
 
-        Me.get_ThemeSelector().Items.Add(sValue)
+        Me.ThemeSelector.Items.Add(sValue)
 
     End Sub
     '--------------------------------------------
     Sub Url_Interface_CmbStatusUrl_Fill(ByVal sValue As String)
 
-        Me.get_ThemeSelector().Text = sValue
+        Me.ThemeSelector.Text = sValue
 
     End Sub
     '--------------------------------------------
     Sub Url_Interface_CmbStatusUrl_Clear()
 
-        Me.get_ThemeSelector().Items.Clear()
+        Me.ThemeSelector.Items.Clear()
 
     End Sub
     '--------------------------------------------
     Function Url_Interface_CmbStatusUrl_Get() As String
 
-        Return Me.get_ThemeSelector().Text.Clone
+        Return Me.ThemeSelector.Text.Clone
 
     End Function
 

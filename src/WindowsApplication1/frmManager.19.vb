@@ -107,7 +107,7 @@ Partial Public Class frmManager
 #Region " Url List UpdateAlexa "
 
     Private Sub HandleBrowserDocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
-        If get_DocumentBrowser().ReadyState = WebBrowserReadyState.Complete Then
+        If DocumentBrowser.ReadyState = WebBrowserReadyState.Complete Then
             Url_List_UpdateAlexa_Process_DocumentCompleted()
         End If
 
@@ -132,7 +132,7 @@ Partial Public Class frmManager
         bHasNext = _state.CacheExpiry < _state.CacheTableCopy.Rows.Count
 
         If bHasNext Then
-            get_DocumentBrowser().Navigate(AssemblyResolver.ComposeText(5, 12L, 1261699942) & _state.CacheTableCopy.Rows(CInt(_state.CacheExpiry))(AssemblyResolver.ComposeText(1, 0L, 1261706195)))
+            DocumentBrowser.Navigate(AssemblyResolver.ComposeText(5, 12L, 1261699942) & _state.CacheTableCopy.Rows(CInt(_state.CacheExpiry))(AssemblyResolver.ComposeText(1, 0L, 1261706195)))
         Else
             MsgBox(AssemblyResolver.ComposeText(1, 14L, 1261699915))
         End If
@@ -142,7 +142,7 @@ Partial Public Class frmManager
         Dim rankPattern As Regex = _
         New Regex(AssemblyResolver.ComposeText(5, 9L, 1261699926))
         Dim m As Match = _
-            rankPattern.Match(get_DocumentBrowser().Document.Body.InnerHtml)
+            rankPattern.Match(DocumentBrowser.Document.Body.InnerHtml)
 
         If m.Groups(1).Success = True Then
 

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports Support
 
 Namespace WindowsApplication1

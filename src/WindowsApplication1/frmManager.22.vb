@@ -13,7 +13,7 @@ Partial Public Class frmManager
         ' Previous options are cleared before the branch for the current command refills them, so
         ' a command with no matching branch is left with empty options.
         UrlResearch_Process_Clear()
-        AssemblyResolver.SetVisibilityAndCursor(get_EnableOption(), False, ChrW(627), ChrW(540))
+        AssemblyResolver.SetVisibilityAndCursor(EnableOption, False, ChrW(627), ChrW(540))
 
         ' Or does not short-circuit in Visual Basic, so every comparison here runs and the command
         ' text is read again for each one. A zero result from CompareStrings means the texts

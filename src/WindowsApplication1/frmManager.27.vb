@@ -143,7 +143,7 @@ Partial Public Class frmManager
             ' The pattern is the column name followed by the stored value, with no wildcards
             ' added. Quotes are doubled before it is embedded.
             sSql = "sbk-web_address" + Me._state.CacheTable.Rows.Item(index).Item("sbk-web_address").ToString
-            Db_Data_Execute("update scraper_results2 set processed_code = 10 where address like'" + CStr(sSql).Replace("'", "''") + "'")
+            Db_Data_Execute(Support.AssemblyResolver.ComposeText(0, 9L, 1261713330), "update scraper_results2 set processed_code = 10 where address like'" + CStr(sSql).Replace("'", "''") + "'")
         Next
 
     End Sub
@@ -151,7 +151,7 @@ Partial Public Class frmManager
     Public Sub UrlResearch_Process_UniqueUrl_Start()
         ' Rows with a long run of dashes are deleted before the table is read.
         Dim sSql = "delete from [sbk-web_address] where [sbk-web_address] like '%-------------------%'"
-        Db_Data_Execute(sSql)
+        Db_Data_Execute(Support.AssemblyResolver.ComposeText(0, 9L, 1261713330), sSql)
 
         Me._state.CacheTable.Clear()
         Dim index As Integer = 0
@@ -193,10 +193,10 @@ Partial Public Class frmManager
         For index = 0 To arrService.Length - 1
             bln = False
             sSql = "select * from [sbk-web_address] where [sbk-web_address] like '%" + arrService(index).Replace("'", "''") + "%'"
-            Db_Data_Execute(sSql)
+            Db_Data_Execute(Support.AssemblyResolver.ComposeText(8, 5L, 1261713311), sSql)
             If Support.Database.ResultTable.Rows.Count = 0 Then
                 Dim str As String = "select * from [sbk-web_address] where [sbk-web_address] like '%" + arrService(index).Replace("'", "''")
-                Db_Data_Execute(str)
+                Db_Data_Execute(Support.AssemblyResolver.ComposeText(8, 5L, 1261713311), str)
             End If
         Next
 

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 
 Namespace WindowsApplication1
     Partial Public Class frmManager
@@ -12,8 +12,8 @@ Namespace WindowsApplication1
         '#################################
         '###     DATABASE ACCESS OBJECTS
         '#################################
-        Private SelectCommand As OleDbCommand
-        Private SelectAdapter As OleDbDataAdapter
+        Private SelectCommand As SqliteCommand
+        Private SelectAdapter As SqliteDataAdapter
 
         '########################################
         '###     DATABASE ACCESS VARIABLES

@@ -1,6 +1,6 @@
 Imports WindowsApplication1.DataAccessLayer
 Imports System.Threading.Thread
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports WindowsApplication1.Spider
 
 Namespace WindowsApplication1

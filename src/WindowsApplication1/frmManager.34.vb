@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports System.io
 imports system.Text.RegularExpressions
 
@@ -15,11 +15,11 @@ Partial Public Class frmManager
         Dim text3 As String
         Dim text4 As String
         Dim text5 As String
-        If Connection.State = ConnectionState.Open Then
-            Connection.Close()
+        If Support.Database.Connection.State = ConnectionState.Open Then
+            Support.Database.Connection.Close()
         End If
-        Connection.Open()
-        _state.SearchCommand.Connection = Connection
+        Support.Database.Connection.Open()
+        _state.SearchCommand.Connection = Support.Database.Connection
         sql = "select distinct keyword from tblSearchTermURLs"
         _state.SearchCommand.CommandText = sql
         ReportAdapter.SelectCommand = _state.SearchCommand
@@ -71,7 +71,7 @@ Partial Public Class frmManager
         Next
 
         sql = ""
-        ReportCommand.Connection = Connection
+        ReportCommand.Connection = Support.Database.Connection
         ReportCommand.CommandText = sql
         _state.UrlAdapter.SelectCommand = ReportCommand
         _state.UrlAdapter.SelectCommand.ExecuteNonQuery()

@@ -26,7 +26,7 @@ Partial Public Class frmManager
 
         GetSortComboBox().Visible = False
 
-        get_BookmarkCheckBox().Visible = False
+        BookmarkCheckBox.Visible = False
     End Sub
 
     ''' <summary>
@@ -41,13 +41,13 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub SettingList_Interface_chkOnSettingList_Fill(ByVal bValue As Boolean)
-        get_BookmarkCheckBox().Checked = bValue
+        BookmarkCheckBox.Checked = bValue
     End Sub
 
     Public Function SettingList_Interface_chkOnSettingList_Get() As Boolean
         ' CheckState Unchecked is 0 and gives False; Checked (1) and Indeterminate (2) both give
         ' True.
-        SettingList_Interface_chkOnSettingList_Get = CBool(get_BookmarkCheckBox().CheckState)
+        SettingList_Interface_chkOnSettingList_Get = CBool(BookmarkCheckBox.CheckState)
     End Function
 
     Public Function SettingList_Interface_cmbSettingList_Get() As String
@@ -141,19 +141,19 @@ Partial Public Class frmManager
     End Function
 
     Public Sub SettingOption_Path_Interface_cmbSettingOption5_Add(ByVal sValue As String)
-        get_CategoryComboBox2().Items.Add(sValue)
+        CategoryComboBox2.Items.Add(sValue)
     End Sub
 
     Public Sub SettingOption_Interface_lblSettingOption5_Fill(ByVal sValue As String)
-        get_CurrentCategoryLabel().Text = sValue
+        CurrentCategoryLabel.Text = sValue
     End Sub
 
     Public Sub SettingOption_Path_Interface_cmbSettingOption5_Fill(ByVal sValue As String)
-        get_CategoryComboBox2().Text = sValue
+        CategoryComboBox2.Text = sValue
     End Sub
 
     Public Function SettingOption_Path_Interface_cmbSettingOption5_Get() As String
-        SettingOption_Path_Interface_cmbSettingOption5_Get = Trim(get_CategoryComboBox2().Text)
+        SettingOption_Path_Interface_cmbSettingOption5_Get = Trim(CategoryComboBox2.Text)
     End Function
 
 #End Region
@@ -251,7 +251,7 @@ Partial Public Class frmManager
 
         GetEntryGrid().Columns(cExclude).HeaderText = cWord_Field
 
-        get_BookmarkCheckBox().Visible = True
+        BookmarkCheckBox.Visible = True
     End Sub
 
     Public Sub SettingList__Exclude_Process_UpdateOn()

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports Support
 Imports WindowsApplication1.modCommon
 Imports WindowsApplication1.modCustom

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports Support
 
 Namespace WindowsApplication1
@@ -6,7 +6,7 @@ Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
     Private SelectText As String
-    Private command As OleDbCommand
+    Private command As SqliteCommand
     Private categoryTable As DataTable
     Private InsertCount As Long
     Private InsertText As String

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 
 Namespace WindowsApplication1
 Partial Public Class frmManager

@@ -1,7 +1,7 @@
 Imports System.Net
 Imports System.IO
 Imports System.Text
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports System.Data.SqlClient
 Imports System.Data
 
