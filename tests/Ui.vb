@@ -6,17 +6,22 @@ Imports Mono.Data.Sqlite
 ' from the shipped schema, and with each message box's text recorded and the box closed.
 Module Ui
     Public Messages As New List(Of String)
+    Public Errors As New List(Of Exception)
+    ' The file a test picks in the next file dialog.
+    Public FileToChoose As String
 
     Public Sub Run(ByVal sql As String, ByVal body As Action)
         Dim failure As Exception = Nothing
         Dim t As New Thread(Sub()
                                 Try
                                     NewDatabase(sql)
+                                    AddHandler Application.ThreadException, AddressOf RecordError
                                     Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
                                     AddHandler timer.Tick, AddressOf CloseMessageBoxes
                                     timer.Start()
                                     body()
                                     timer.Stop()
+                                    RemoveHandler Application.ThreadException, AddressOf RecordError
                                 Catch ex As Exception
                                     failure = ex
                                 Finally
@@ -33,6 +38,7 @@ Module Ui
 
     Private Sub NewDatabase(ByVal sql As String)
         Messages.Clear()
+        Errors.Clear()
         Support.Database.Connection.Close()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
@@ -58,8 +64,15 @@ Module Ui
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.Close()
+            ElseIf f.GetType().Name = "DialogForm" Then
+                f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileToChoose
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
             End If
         Next
+    End Sub
+
+    Private Sub RecordError(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Errors.Add(e.Exception)
     End Sub
 
     Public Function Find(Of T As Control)(ByVal owner As Control, ByVal name As String) As T

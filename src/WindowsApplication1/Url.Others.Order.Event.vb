@@ -20,7 +20,7 @@ Partial Public Class frmManager
     ''' <summary>
     ''' Only these two commands need the value combo refilled when the selection changes.
     ''' </summary>
-    Private Sub OnOrderCommandChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub OnOrderCommandChanged(sender As System.Object, e As System.EventArgs) Handles PreviewSelector.SelectedIndexChanged
         If Url_Others_Order_Interface_CmbCommandUrlOthers_Get() = "Move: Url type" Then
             Url_Others_Move_Process_FillUrlType()
         ElseIf Url_Others_Order_Interface_CmbCommandUrlOthers_Get() = "Output: Order >> Select" Then
@@ -28,7 +28,7 @@ Partial Public Class frmManager
         End If
     End Sub
 
-    Private Sub RouteOrderCommand(sender As System.Object, e As System.EventArgs)
+    Private Sub RouteOrderCommand(sender As System.Object, e As System.EventArgs) Handles DeleteButton.Click
         ' This placeholder text is the first item added in Initialize, so it is what an untouched
         ' combo shows.
         If Url_Others_Order_Interface_CmbCommandUrlOthers_Get() = "Please select..." Then

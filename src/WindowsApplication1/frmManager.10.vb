@@ -78,10 +78,10 @@ Partial Public Class frmManager
 
 #Region "Keyword - Event - Report Event"
 
-    Private Sub OnReportColumnsClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnReportColumnsClick(ByVal sender As Object, ByVal e As EventArgs) Handles PrintButton.Click
         Keyword_Report_Process_GetReportColumns()
     End Sub
-    Private Sub OnReportCommandChanged(sender As Object, e As EventArgs)
+    Private Sub OnReportCommandChanged(sender As Object, e As EventArgs) Handles TypeComboBox.SelectedIndexChanged
         Dim bValue As Boolean = Keyword_Report_Interface_CmbReportCommand_Get() = AssemblyResolver.ComposeText(5, 4L, 1261704734)
 
         If bValue Then
@@ -102,7 +102,7 @@ Partial Public Class frmManager
         Keyword_Process_FillNote()
     End Sub
 
-    Private Sub RunReportCommand(sender As Object, e As EventArgs)
+    Private Sub RunReportCommand(sender As Object, e As EventArgs) Handles ConfirmButton.Click
         Dim bValue As Boolean = Keyword_Report_Interface_CmbReportCommand_Get() = AssemblyResolver.ComposeText(5, 0L, 1261713081)
         If bValue Then
             MsgBox(AssemblyResolver.ComposeText(1, 0L, 1261709427))

@@ -242,7 +242,7 @@ LB_WARNING:
         GetDetailLabel2().Text = sValue
     End Sub
 
-    Private Sub OnCommandChangedFillOptions(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnCommandChangedFillOptions(ByVal sender As Object, ByVal e As System.EventArgs) Handles CategoryComboBox3.SelectedIndexChanged
         ' Each command text is two constants joined together, so the combo text must equal the
         ' whole joined string.
         If Keyword_Report_Interface_CmbReportCommand_Get() = (CONTROL_OPERATION_REPORT_OR & CONTROL_OPERATION_REPORT_NOTE) Or
@@ -269,7 +269,7 @@ LB_WARNING:
     ''' Branches are tested in order and only the first match runs. A command matching none of them
     ''' does nothing.
     ''' </summary>
-    Private Sub OnCommandChangedDispatch(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnCommandChangedDispatch(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConfirmButton2.Click
 
         If Keyword_Report_Interface_CmbReportCommand_Get() = (CONTROL_OPERATION_SELECT_OR & CONTROL_OPERATION_REPORT_NOTE) Then
             MsgBox("Undefined", MsgBoxStyle.OkOnly)

@@ -276,7 +276,7 @@ Keyword_Others_Process_LabelNote_01:
         Next
     End Sub
 
-    Private Sub CheckAllKeywordsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckAllKeywordsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ActiveCheckBox.CheckedChanged
         Keyword_All_Process_SelectAll(KeywordAll_Interface_chkAllKeyword_Get())
         Keyword_Process_Fill()
     End Sub

@@ -146,11 +146,11 @@ Partial Public Class frmManager
 
 #Region "Event_Process"
 
-    Private Sub OnUrlTypeRefreshClick(sender As Object, e As EventArgs)
+    Private Sub OnUrlTypeRefreshClick(sender As Object, e As EventArgs) Handles fillButton.Click
         ReloadUrlTypeSelection()
     End Sub
 
-    Private Sub OnUrlTypeCommandClick(sender As Object, e As EventArgs)
+    Private Sub OnUrlTypeCommandClick(sender As Object, e As EventArgs) Handles AddButton.Click
 
         Select Case UrlType_Interface_CmbCommandUrlType_Get()
             Case ""

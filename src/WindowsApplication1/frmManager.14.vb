@@ -283,25 +283,25 @@ Partial Public Class frmManager
 
 #End Region
 
-    Private Sub OnUrlGridRowChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnUrlGridRowChanged(sender As Object, e As System.EventArgs) Handles ResultsGrid.Click
         ' DeleteCount keeps the zero-based index of the current grid row.
         DeleteCount = GetResultsGrid().CurrentRow.Index
         Url_Process_FillFromGrid()
     End Sub
 
 
-    Private Sub OnSelectAllClicked(sender As Object, e As System.EventArgs)
+    Private Sub OnSelectAllClicked(sender As Object, e As System.EventArgs) Handles OptionCheckBox.Click
         ' The select-all state is applied first, then the grid is refilled to show it.
         Url_Process_SelectAll(Url_Interface_chkAll_Get())
         Url_Process_Fill()
     End Sub
 
-    Private Sub OnGridScrollRequested(sender As Object, e As System.EventArgs)
+    Private Sub OnGridScrollRequested(sender As Object, e As System.EventArgs) Handles ResultsGrid.Sorted
         ' This scrolls the grid so the current row becomes the first visible row.
         GetResultsGrid().FirstDisplayedScrollingRowIndex = GetResultsGrid().CurrentRow.Index
     End Sub
 
-    Private Sub OnUrlCellClicked(sender As Object, e As System.EventArgs)
+    Private Sub OnUrlCellClicked(sender As Object, e As System.EventArgs) Handles ResultsGrid.CellDoubleClick
         Dim _Bool_CellValue As Boolean = CBool(GetResultsGrid().CurrentRow.Cells("Run").Value)
         ' The address is opened only when the row's Run cell is unchecked.
         If Not _Bool_CellValue Then

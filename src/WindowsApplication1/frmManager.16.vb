@@ -209,7 +209,7 @@ Partial Public Class frmManager
 
 #Region "Other functions"
 
-    Private Sub HandleProcessCommand(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleProcessCommand(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
 
         ' A command that matches none of these names does nothing. "Archive" only shows a message
         ' here.

@@ -6,7 +6,7 @@ Partial Public Class frmManager
     ''' The options list is refilled only for the three Alexa entries. The note is refilled on every
     ''' selection change.
     ''' </summary>
-    Private Sub OnUrlListSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnUrlListSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeSelector.SelectedIndexChanged
         If Url_List_Interface_CmbCommandUrlList_Get() = "Alexa Update" Or _
         Url_List_Interface_CmbCommandUrlList_Get() = "Alexa Data" Or _
         Url_List_Interface_CmbCommandUrlList_Get() = "Alexa Info" Then
@@ -19,7 +19,7 @@ Partial Public Class frmManager
     ''' Each branch compares the dropdown text exactly and exits after its handler, so at most one
     ''' handler runs. Text that matches no branch does nothing.
     ''' </summary>
-    Private Sub RunUrlListCommand(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RunUrlListCommand(ByVal sender As Object, ByVal e As System.EventArgs) Handles ApplyButton3.Click
         If Url_List_Interface_CmbCommandUrlList_Get() = "Domain Whois" Then
             MsgBox("Not currently implemented.")
             Exit Sub

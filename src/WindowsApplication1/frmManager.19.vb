@@ -106,7 +106,7 @@ Partial Public Class frmManager
 #End Region
 #Region " Url List UpdateAlexa "
 
-    Private Sub HandleBrowserDocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+    Private Sub HandleBrowserDocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles DocumentBrowser.DocumentCompleted
         If DocumentBrowser.ReadyState = WebBrowserReadyState.Complete Then
             Url_List_UpdateAlexa_Process_DocumentCompleted()
         End If

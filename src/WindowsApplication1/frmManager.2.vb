@@ -6,7 +6,7 @@ Partial Public Class frmManager
 
     Private ImportFileDialog As System.Windows.Forms.OpenFileDialog
     Private ImportCombo As System.Windows.Forms.ComboBox
-    Private fillButton As System.Windows.Forms.Button
+    Private WithEvents fillButton As System.Windows.Forms.Button
     Private DetailTab As System.Windows.Forms.TabPage
 
     Private CurrentIndex As Integer
@@ -180,7 +180,7 @@ Partial Public Class frmManager
 
 #Region "Process"
 
-    Private Sub CountryComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CountryComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CategoryComboBox.SelectedIndexChanged
         ' The row index is moved before Country_Process_Fill. DoFill then overwrites RecordEnd
         ' from that row whenever the table has rows.
         Call Me.Country_Process_GoToCountry(Me.Country_Interface_CmbCountry_Get)

@@ -178,7 +178,7 @@ Partial Public Class frmManager
 
         UrlResearch_View_Process_Navigate(v)
     End Sub
-    Private Sub OnGridSelectionChanged(ByVal v As Object, ByVal w As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnGridSelectionChanged(ByVal v As Object, ByVal w As System.Windows.Forms.DataGridViewCellEventArgs) Handles ResultsGrid.CellClick
 
         Dim x As Boolean
 
@@ -208,7 +208,7 @@ Partial Public Class frmManager
         Db_Data_Execute(3, w)
 
     End Sub
-    Private Sub OnBrowserDocumentCompleted(ByVal v As Object, ByVal w As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+    Private Sub OnBrowserDocumentCompleted(ByVal v As Object, ByVal w As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles Browser.DocumentCompleted
 
         Dim x As Boolean
         Dim y As Boolean
@@ -251,7 +251,7 @@ Partial Public Class frmManager
 
         End If
     End Sub
-    Private Sub OnGridCellClick2(ByVal v As Object, ByVal w As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnGridCellClick2(ByVal v As Object, ByVal w As System.Windows.Forms.DataGridViewCellEventArgs) Handles ResultsGrid.CellContentClick
 
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class frmManager
     Private DeleteTable As DataTable
     Private MergeText As String
 
-    Private Sub OnNavigateClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnNavigateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbortButton.Click
         Dim Source As String = Nothing
         ' CStr fails on a DBNull cell, so the current row must hold a value in this column.
         Source = CStr(ResultsGrid.CurrentRow.Cells(AssemblyResolver.ComposeText(3, 4L, 1261706193)).Value)
@@ -161,7 +161,7 @@ Partial Public Class frmManager
         GetTitleLabel2().Text = (Me.DeleteTable.Rows.Count & AssemblyResolver.ComposeText(8, 14L, 1261704396))
     End Sub
 
-    Private Sub OnCategorySelectChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCategorySelectChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TargetCombo.SelectedIndexChanged
         ' The move handler runs only when the command combo holds this one value. Every other
         ' selection is ignored here.
         If (UrlResearch_Command_Interface_CmbCommandUrlResearch_Get() = AssemblyResolver.ComposeText(7, 13L, 1261702929)) Then

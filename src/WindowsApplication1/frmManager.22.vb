@@ -8,7 +8,7 @@ Partial Public Class frmManager
     ''' Runs when the command selection changes. It resets the option lists, picks the option filler
     ''' for the chosen command, then updates the explanatory notes.
     ''' </summary>
-    Private Sub RunCommandClick(ByVal v1 As Object, ByVal e1 As System.EventArgs)
+    Private Sub RunCommandClick(ByVal v1 As Object, ByVal e1 As System.EventArgs) Handles FilterCombo2.SelectedIndexChanged
 
         ' Previous options are cleared before the branch for the current command refills them, so
         ' a command with no matching branch is left with empty options.
@@ -36,7 +36,7 @@ Partial Public Class frmManager
     ''' Runs the action for the selected command. ElseIf means only the first matching branch runs,
     ''' so a command matching two conditions always takes the earlier one.
     ''' </summary>
-    Private Sub DispatchCommandClick(ByVal v1 As Object, ByVal e1 As System.EventArgs)
+    Private Sub DispatchCommandClick(ByVal v1 As Object, ByVal e1 As System.EventArgs) Handles RunButton.Click
 
         If Common.CompareStrings(UrlResearch_Command_Interface_CmbCommandUrlResearch_Get(), AssemblyResolver.ComposeText(6, 5L, 1261713082), False, 520, 620) = 0 Then
 

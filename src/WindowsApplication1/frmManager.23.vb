@@ -87,15 +87,15 @@ Partial Public Class frmManager
 
 #End Region
 
-    Private Sub HandleNoOpClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleNoOpClick(ByVal sender As Object, ByVal e As EventArgs) Handles HintControl.Click
 
     End Sub
 
-    Private Sub RunUrlResearchFillClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunUrlResearchFillClick(ByVal sender As Object, ByVal e As EventArgs) Handles refreshCommandButton.Click
         UrlResearch_Process_Fill()
     End Sub
 
-    Private Sub RunAllUrlResearchClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunAllUrlResearchClick(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         ' ## Aim: Launch the phase 1 - researchAll - Google
         UrlResearchAll_Process_Start()
         UrlResearch_Process_Fill()

@@ -73,7 +73,7 @@ Partial Public Class frmManager
     End Function
 
     ' > Events
-    Private Sub OnCommandChangedFill(sender As Object, e As System.EventArgs)
+    Private Sub OnCommandChangedFill(sender As Object, e As System.EventArgs) Handles RegionSelector.SelectedIndexChanged
 
         ' Option Move : 
         ' When the user Clicks Move, Move some Urls to Another Url Types
@@ -83,7 +83,7 @@ Partial Public Class frmManager
 
         Exit Sub
     End Sub
-    Private Sub OnCommandSelected(sender As Object, e As System.EventArgs)
+    Private Sub OnCommandSelected(sender As Object, e As System.EventArgs) Handles ApplyButton2.Click
 
         ' Processing ...
 

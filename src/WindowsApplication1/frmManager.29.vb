@@ -57,7 +57,7 @@ Namespace WindowsApplication1
                 End If
             Next
             UrlResearch_Process_Output()
-            GetMainTabs().SelectTab("OutputInput")
+            GetMainTabs().SelectTab("TabOutput")
         End Sub
 
         Private Sub ResetState()

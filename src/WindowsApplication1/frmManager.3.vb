@@ -135,7 +135,7 @@ Namespace WindowsApplication1
         '#########################################################
         '###             EVENT COUNTRY EDIT
         '#########################################################
-        Private Sub DispatchCountryEditAction(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub DispatchCountryEditAction(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
             If Country_Edit_Interface_CmbCountryEdit_Get() = Db_Cst_TextSelect Then
                 MsgBox("Please select an action.")
             ElseIf Country_Edit_Interface_CmbCountryEdit_Get() = Db_Cst_TextAdd Then
@@ -310,7 +310,7 @@ Namespace WindowsApplication1
         '############################################################
         '###         CATEGORY SELECT INDEX CHANGE
         '############################################################
-        Private Sub OnCategoryChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub OnCategoryChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SourceComboBox.SelectedIndexChanged
             ' The category is selected before the URL types are cleared and the category view is
             ' refilled, so the fill reads the new selection.
             Category_Process_GoToCategory(Category_Interface_CmbNameCategory_Get())

@@ -5,7 +5,7 @@ Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
     Private previewWebBrowser As WebBrowser
-    Private refreshCommandButton As Button
+    Private WithEvents refreshCommandButton As Button
     Private mainTabPages As TabControl
     Private SortKey As String
 
@@ -67,10 +67,10 @@ Partial Public Class frmManager
     Public Sub UrlResearch_Resize_Process_Initialize()
         SortKey = strFULL
     End Sub
-    Private Sub OnFormResize(sender As Object, e As EventArgs)
+    Private Sub OnFormResize(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         UrlResearch_Resize_Process_ViewMode()
     End Sub
-    Private Sub OnViewModeChanged(sender As Object, e As EventArgs)
+    Private Sub OnViewModeChanged(sender As Object, e As EventArgs) Handles enabledCheckBox3.CheckedChanged
         UrlResearch_Resize_Process_ViewMode()
     End Sub
     ''' <summary>
@@ -173,7 +173,7 @@ Partial Public Class frmManager
         ' the text box each time.
         RefreshTimer.Interval = 30000
     End Sub
-    Private Sub OnUrlResearchTimerTick(sender As Object, e As EventArgs)
+    Private Sub OnUrlResearchTimerTick(sender As Object, e As EventArgs) Handles RefreshTimer.Tick
         OutputInput_Process_FillValue()
     End Sub
 

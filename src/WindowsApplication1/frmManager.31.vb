@@ -88,7 +88,7 @@ Partial Public Class frmManager
         GetSortCombo.Items.Clear()
     End Sub
     'Input Process
-    Private Sub OnSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         Dim TmpBoolean As Boolean
         Dim TmpBoolean2 As Boolean
         Dim TmpBoolean3 As Boolean
@@ -171,10 +171,10 @@ Partial Public Class frmManager
             End If
         End If
     End Sub
-    Private Sub OnCopyClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCopyClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyButton.Click
         Clipboard.SetText(OutputInput_Interface_txtOutputInput_Get())
     End Sub
-    Private Sub OnResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetButton.Click
         OutputInput_Interface_txtOutputInput_Fill("Validated.")
     End Sub
     Sub OutputInputImport_Process_Initialize()

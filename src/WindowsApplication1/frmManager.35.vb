@@ -219,7 +219,7 @@ Namespace WindowsApplication1
 
 #Region "Setting List"
 
-        Private Sub RefreshSettingOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub RefreshSettingOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntryGrid.CellClick
 
             'select correct setting option
             If SettingList_Interface_cmbSettingList_Get() = AssemblyResolver.ComposeText(5, 8L, 1261730842) Then
@@ -230,7 +230,7 @@ Namespace WindowsApplication1
 
         End Sub
 
-        Private Sub OnSettingListUpdate(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub OnSettingListUpdate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BookmarkCheckBox.CheckedChanged
 
             'select correct setting option
             If SettingList_Interface_cmbSettingList_Get() = AssemblyResolver.ComposeText(0, 2L, 1261730847) Then
@@ -239,7 +239,7 @@ Namespace WindowsApplication1
 
         End Sub
 
-        Private Sub ResetSettingList(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub ResetSettingList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SortCombo2.SelectedIndexChanged
 
             'Settting List
             SettingList_Process_Reset()
@@ -255,7 +255,7 @@ Namespace WindowsApplication1
 
         End Sub
 
-        Private Sub ExpandSettingList(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub ExpandSettingList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandButton.Click
 
             'select correct setting item
             If SettingList_Interface_cmbSettingList_Get() = AssemblyResolver.ComposeText(6, 8L, 1261730841) Then

@@ -241,13 +241,13 @@ Partial Public Class frmManager
 
     End Sub
 
-    Private Sub OnFirstLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub OnFirstLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ProcessLinkLabel.LinkClicked
 
         Process.Start("https://www.social.example/pages/app-talk/100000000000000")
 
     End Sub
 
-    Private Sub OnSecondLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub OnSecondLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ResearchLinkLabel.LinkClicked
 
         Process.Start("http://www.partner.example")
 

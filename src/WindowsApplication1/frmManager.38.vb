@@ -4,7 +4,7 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits Form
 
-    Private Sub LinkLabelClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabelClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SettingsLinkLabel.LinkClicked
         Common.StartProcess(AssemblyResolver.ComposeText(8, 6L, 1261725185), 17, 33)
     End Sub
 
@@ -125,17 +125,17 @@ Partial Public Class frmManager
         Setting_Login_Process_Fill()
     End Sub
 
-    Private Sub OnApplyClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnApplyClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApplyButton.Click
 
     End Sub
 
-    Private Sub OnRefreshClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles refreshButton.Click
     End Sub
 
-    Private Sub OnCategoryChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnCategoryChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles CategoryComboBox2.SelectedIndexChanged
     End Sub
 
-    Private Sub OnSaveLoginCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSaveLoginCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActiveCheckBox.CheckedChanged
         Login_SaveLoginAutomatically()
 
     End Sub
@@ -176,11 +176,11 @@ Partial Public Class frmManager
         End If
     End Function
 
-    Private Sub OnUrlTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnUrlTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles urlTextBox.TextChanged
 
     End Sub
 
-    Private Sub OnBrowserDocumentCompleted2(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+    Private Sub OnBrowserDocumentCompleted2(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles PreviewBrowser.DocumentCompleted
 
     End Sub
 End Class

@@ -3,7 +3,7 @@ Partial Class frmManager
     Inherits System.Windows.Forms.Form
 
     Private commandComboBox As System.Windows.Forms.ComboBox
-    Private HintControl As System.Windows.Forms.Button
+    Private WithEvents HintControl As System.Windows.Forms.Button
     Private PreviewSourceCombo As System.Windows.Forms.ComboBox
 
     Friend WithEvents SourceSelector As System.Windows.Forms.ComboBox

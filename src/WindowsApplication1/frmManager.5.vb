@@ -86,7 +86,7 @@ Partial Public Class frmManager
         End If
     End Sub
 
-    Private Sub HandleCategoryEditAction(sender As Object, e As EventArgs)
+    Private Sub HandleCategoryEditAction(sender As Object, e As EventArgs) Handles EditButton.Click
         ' This selection is refused with a message before the dispatch below, so it never reaches
         ' an edit routine.
         Dim bStatusCategoryAvailable As Boolean = Category_Edit_Interface_CmbCategoryEdit_Get() = AssemblyResolver.ComposeText(2, 9L, 1261713086)

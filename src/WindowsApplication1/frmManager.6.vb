@@ -119,24 +119,24 @@ Partial Public Class frmManager
         Db_Data_Execute("", sSQL)
     End Sub
 
-    Private Sub OnCategoryNextClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCategoryNextClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextButton.Click
         ' The move only changes the current record, so the refill is needed to show it in the
         ' controls.
         Category_Data_MoveNext()
         Category_Process_Fill()
     End Sub
-    Private Sub OnCategoryPreviousClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCategoryPreviousClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviousButton.Click
         Category_Data_MovePrevious()
         Category_Process_Fill()
     End Sub
 
-    Private Sub OnSettingPathSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSettingPathSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton2.Click
         ' Filling after saving shows the path as read back from the database, not as typed.
         Setting_Path_Process_Save()
         Setting_Path_Process_Fill()
     End Sub
 
-    Private Sub OnSettingPathBrowseClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSettingPathBrowseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
         FileDialog.ShowDialog()
         Setting_Path_Interface_txtPath_Fill(FileDialog.FileName.ToString)
     End Sub
@@ -187,7 +187,7 @@ Partial Public Class frmManager
         'return data from control...
         Return GetSearchTextBox2().Text.ToString
     End Function
-    Private Sub OnKeywordTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnKeywordTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TargetComboBox.SelectedIndexChanged
         ' PageEnd holds the id of the selected keyword type, and the keyword and URL lists are
         ' filled for that type.
         Me._state.PageEnd = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(KeywordType_Interface_cmbKeywordType_Get)

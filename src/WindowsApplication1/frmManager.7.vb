@@ -64,7 +64,7 @@ Partial Public Class frmManager
 #End Region
 
 #Region "KeywordType __EVENT__ Methods (Button) "
-    Private Sub HandleCommandChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub HandleCommandChanged(sender As System.Object, e As System.EventArgs) Handles SubmitButton.Click
         Select Case True
             Case KeywordType_Edit_Interface_CmbCommandKeywordType_Get() = Support.AssemblyResolver.ComposeText(6, 13L, 1261713082)
                 KeywordType_Edit_Event_Add()
@@ -190,7 +190,7 @@ Partial Public Class frmManager
 #End Region
 
 #Region "KeywordLink Object"
-    Private Sub OnGridCellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnGridCellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridView.CellClick
         Dim tmp = GetGridView().CurrentCell
         If tmp.ColumnIndex <> 3 Then
             Exit Sub
@@ -199,7 +199,7 @@ Partial Public Class frmManager
 
     End Sub
 
-    Private Sub OnRowSelected(sender As System.Object, e As System.EventArgs)
+    Private Sub OnRowSelected(sender As System.Object, e As System.EventArgs) Handles GridView.Click
         Keyword_Helper_GetCurrentKeywordId()
         Keyword_Process_FillFromGrid()
     End Sub

@@ -79,7 +79,7 @@ Namespace WindowsApplication1
         'End Record Count
 
         'Interface Events
-        Private Sub ExecuteKeywordCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub ExecuteKeywordCommand(ByVal sender As Object, ByVal e As EventArgs) Handles actionButton.Click
             If Keyword_Edit_Interface_CmbKeywordCommand_Get() = "Add Keyword" Then
                 MsgBox("You do not have permission to add a new Keyword. Please see your supervisor for more information.")
             ElseIf Keyword_Edit_Interface_CmbKeywordCommand_Get() = "Add" Then

@@ -13,7 +13,7 @@ Partial Public Class frmManager
 #Region "Global"
     Private Shared weakReferences As List(Of WeakReference)
     Private DetailsPage As TabPage
-    Private enabledCheckBox As CheckBox
+    Private WithEvents enabledCheckBox As CheckBox
     Friend WithEvents BookmarkCheckBox As CheckBox
     Friend WithEvents CurrentCategoryLabel As Label
     Friend WithEvents KeywordComboBox As ComboBox
@@ -35,7 +35,7 @@ Partial Public Class frmManager
     ''' Runs every setup step once, in a fixed order. Each step starts only after the previous one
     ''' returns, so an exception in one step skips all the later ones.
     ''' </summary>
-    Private Sub FormLoad(sender As System.Object, e As System.EventArgs)
+    Private Sub FormLoad(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Assigned first, so every later setup step runs with this filter already in place.
         CurrentFilter = Global.Support.AssemblyResolver.ComposeText(0, 9L, 1261708941)
         Global.Support.TextResources.Initialize()
@@ -81,16 +81,16 @@ Partial Public Class frmManager
 #End Region
 #End Region
 
-    Private Sub HandleBookmarkCheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub HandleBookmarkCheckedChanged(sender As System.Object, e As System.EventArgs) Handles enabledCheckBox.CheckedChanged
         Bookmark_Process_UpdateCheckedChanged()
     End Sub
 
 
-    Private Sub HandleBookmarkSet(sender As System.Object, e As System.EventArgs)
+    Private Sub HandleBookmarkSet(sender As System.Object, e As System.EventArgs) Handles CommitButton.Click
         Bookmark_Process_SetBookmark()
     End Sub
 
-    Private Sub HandleCategoryGoTo(sender As System.Object, e As System.EventArgs)
+    Private Sub HandleCategoryGoTo(sender As System.Object, e As System.EventArgs) Handles SecondaryButton.Click
         Category_Process_GoToCategory(Bookmark_Interface_lblCurrentCategory_Get())
         ' Refills the category list after every jump, the same call made at load.
         Category_Process_Fill()
