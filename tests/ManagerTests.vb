@@ -33,7 +33,7 @@ Public Class ManagerTests
                         Assert.True(grid.Columns.Contains(column), column)
                     Next
                     Assert.Equal(1, Errors.Count)
-                    Assert.Contains("LoadUrlTypeData", Errors(0).StackTrace)
+                    Assert.True(Errors(0).StackTrace.Contains("LoadUrlTypeData"), Errors(0).ToString())
                     ' The steps after it did not run: the URL commands are still empty.
                     Assert.Equal(0, Find(Of ComboBox)(f, "FilterSelector").Items.Count)
                 End Sub)

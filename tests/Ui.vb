@@ -39,7 +39,9 @@ Module Ui
     Private Sub NewDatabase(ByVal sql As String)
         Messages.Clear()
         Errors.Clear()
+        ' As at a new start of the program: no connection, no rows left from another window.
         Support.Database.Connection.Close()
+        Support.Database.ResultTable.Reset()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
         Directory.SetCurrentDirectory(folder)

@@ -237,6 +237,7 @@ Partial Class frmManager
         Me.MainTabs.Size = New System.Drawing.Size(984, 661)
         Me.Controls.Add(Me.MainTabs)
         Me.SecondTab.Name = "SecondTab"
+        Me.SecondTab.Text = "Countries and categories"
         Me.MainTabs.Controls.Add(Me.SecondTab)
         Me.CategoryComboBox.Location = New System.Drawing.Point(8, 8)
         Me.CategoryComboBox.Name = "CategoryComboBox"
@@ -248,6 +249,7 @@ Partial Class frmManager
         Me.SecondTab.Controls.Add(Me.FilterComboBox2)
         Me.CloseButton.Location = New System.Drawing.Point(328, 8)
         Me.CloseButton.Name = "CloseButton"
+        Me.CloseButton.Text = "Run"
         Me.CloseButton.Size = New System.Drawing.Size(75, 23)
         Me.SecondTab.Controls.Add(Me.CloseButton)
         Me.SourceComboBox.Location = New System.Drawing.Point(488, 8)
@@ -260,14 +262,17 @@ Partial Class frmManager
         Me.SecondTab.Controls.Add(Me.SortComboBox)
         Me.EditButton.Location = New System.Drawing.Point(808, 8)
         Me.EditButton.Name = "EditButton"
+        Me.EditButton.Text = "Run"
         Me.EditButton.Size = New System.Drawing.Size(75, 23)
         Me.SecondTab.Controls.Add(Me.EditButton)
         Me.PreviousButton.Location = New System.Drawing.Point(8, 36)
         Me.PreviousButton.Name = "PreviousButton"
+        Me.PreviousButton.Text = "Previous"
         Me.PreviousButton.Size = New System.Drawing.Size(75, 23)
         Me.SecondTab.Controls.Add(Me.PreviousButton)
         Me.NextButton.Location = New System.Drawing.Point(168, 36)
         Me.NextButton.Name = "NextButton"
+        Me.NextButton.Text = "Next"
         Me.NextButton.Size = New System.Drawing.Size(75, 23)
         Me.SecondTab.Controls.Add(Me.NextButton)
         Me.DetailLabel3.Location = New System.Drawing.Point(328, 36)
@@ -284,10 +289,12 @@ Partial Class frmManager
         Me.SecondTab.Controls.Add(Me.TotalLabel)
         Me.CommitButton.Location = New System.Drawing.Point(808, 36)
         Me.CommitButton.Name = "CommitButton"
+        Me.CommitButton.Text = "Set Bookmark"
         Me.CommitButton.Size = New System.Drawing.Size(75, 23)
         Me.SecondTab.Controls.Add(Me.CommitButton)
         Me.SecondaryButton.Location = New System.Drawing.Point(8, 64)
         Me.SecondaryButton.Name = "SecondaryButton"
+        Me.SecondaryButton.Text = "Go to Bookmark"
         Me.SecondaryButton.Size = New System.Drawing.Size(75, 23)
         Me.SecondTab.Controls.Add(Me.SecondaryButton)
         Me.valueComboBox.Location = New System.Drawing.Point(168, 64)
@@ -327,6 +334,7 @@ Partial Class frmManager
         Me.ModeComboBox.Size = New System.Drawing.Size(150, 21)
         Me.SecondTab.Controls.Add(Me.ModeComboBox)
         Me.DetailTabPage.Name = "DetailTabPage"
+        Me.DetailTabPage.Text = "Keywords"
         Me.MainTabs.Controls.Add(Me.DetailTabPage)
         Me.TargetComboBox.Location = New System.Drawing.Point(8, 8)
         Me.TargetComboBox.Name = "TargetComboBox"
@@ -338,6 +346,7 @@ Partial Class frmManager
         Me.DetailTabPage.Controls.Add(Me.GroupComboBox2)
         Me.SubmitButton.Location = New System.Drawing.Point(328, 8)
         Me.SubmitButton.Name = "SubmitButton"
+        Me.SubmitButton.Text = "Run"
         Me.SubmitButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailTabPage.Controls.Add(Me.SubmitButton)
         Me.ActiveCheckBox.Location = New System.Drawing.Point(488, 8)
@@ -362,6 +371,7 @@ Partial Class frmManager
         Me.DetailTabPage.Controls.Add(Me.ExportComboBox)
         Me.actionButton.Location = New System.Drawing.Point(328, 36)
         Me.actionButton.Name = "actionButton"
+        Me.actionButton.Text = "Run"
         Me.actionButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailTabPage.Controls.Add(Me.actionButton)
         Me.ValueLabel.Location = New System.Drawing.Point(488, 36)
@@ -382,10 +392,12 @@ Partial Class frmManager
         Me.DetailTabPage.Controls.Add(Me.DetailLabel2)
         Me.PrintButton.Location = New System.Drawing.Point(168, 64)
         Me.PrintButton.Name = "PrintButton"
+        Me.PrintButton.Text = "Columns"
         Me.PrintButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailTabPage.Controls.Add(Me.PrintButton)
         Me.ConfirmButton.Location = New System.Drawing.Point(328, 64)
         Me.ConfirmButton.Name = "ConfirmButton"
+        Me.ConfirmButton.Text = "Run"
         Me.ConfirmButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailTabPage.Controls.Add(Me.ConfirmButton)
         Me.CategoryComboBox3.Location = New System.Drawing.Point(488, 64)
@@ -398,6 +410,7 @@ Partial Class frmManager
         Me.DetailTabPage.Controls.Add(Me.NoteLabel2)
         Me.ConfirmButton2.Location = New System.Drawing.Point(808, 64)
         Me.ConfirmButton2.Name = "ConfirmButton2"
+        Me.ConfirmButton2.Text = "Run"
         Me.ConfirmButton2.Size = New System.Drawing.Size(75, 23)
         Me.DetailTabPage.Controls.Add(Me.ConfirmButton2)
         Me.urlLabel2.Location = New System.Drawing.Point(8, 92)
@@ -444,6 +457,7 @@ Partial Class frmManager
         Me.DetailBrowser.Size = New System.Drawing.Size(952, 233)
         Me.DetailTabPage.Controls.Add(Me.DetailBrowser)
         Me.resultsTab.Name = "resultsTab"
+        Me.resultsTab.Text = "URLs"
         Me.MainTabs.Controls.Add(Me.resultsTab)
         Me.RegionComboBox.Location = New System.Drawing.Point(8, 8)
         Me.RegionComboBox.Name = "RegionComboBox"
@@ -455,10 +469,12 @@ Partial Class frmManager
         Me.resultsTab.Controls.Add(Me.SourceSelector)
         Me.AddButton.Location = New System.Drawing.Point(328, 8)
         Me.AddButton.Name = "AddButton"
+        Me.AddButton.Text = "Run"
         Me.AddButton.Size = New System.Drawing.Size(75, 23)
         Me.resultsTab.Controls.Add(Me.AddButton)
         Me.fillButton.Location = New System.Drawing.Point(488, 8)
         Me.fillButton.Name = "fillButton"
+        Me.fillButton.Text = "Refresh"
         Me.fillButton.Size = New System.Drawing.Size(75, 23)
         Me.resultsTab.Controls.Add(Me.fillButton)
         Me.commandLabel2.Location = New System.Drawing.Point(648, 8)
@@ -495,6 +511,7 @@ Partial Class frmManager
         Me.resultsTab.Controls.Add(Me.FilterSelector)
         Me.OkButton.Location = New System.Drawing.Point(8, 64)
         Me.OkButton.Name = "OkButton"
+        Me.OkButton.Text = "Run"
         Me.OkButton.Size = New System.Drawing.Size(75, 23)
         Me.resultsTab.Controls.Add(Me.OkButton)
         Me.StatusLabelValue.Location = New System.Drawing.Point(168, 64)
@@ -515,6 +532,7 @@ Partial Class frmManager
         Me.resultsTab.Controls.Add(Me.LogLabel)
         Me.ApplyButton3.Location = New System.Drawing.Point(808, 64)
         Me.ApplyButton3.Name = "ApplyButton3"
+        Me.ApplyButton3.Text = "Run"
         Me.ApplyButton3.Size = New System.Drawing.Size(75, 23)
         Me.resultsTab.Controls.Add(Me.ApplyButton3)
         Me.PreviewSelector.Location = New System.Drawing.Point(8, 92)
@@ -523,6 +541,7 @@ Partial Class frmManager
         Me.resultsTab.Controls.Add(Me.PreviewSelector)
         Me.DeleteButton.Location = New System.Drawing.Point(168, 92)
         Me.DeleteButton.Name = "DeleteButton"
+        Me.DeleteButton.Text = "Run"
         Me.DeleteButton.Size = New System.Drawing.Size(75, 23)
         Me.resultsTab.Controls.Add(Me.DeleteButton)
         Me.enabledCheckBox2.Location = New System.Drawing.Point(328, 92)
@@ -573,6 +592,7 @@ Partial Class frmManager
         Me.DocumentBrowser.Size = New System.Drawing.Size(952, 247)
         Me.resultsTab.Controls.Add(Me.DocumentBrowser)
         Me.DetailsTab.Name = "DetailsTab"
+        Me.DetailsTab.Text = "URL research"
         Me.MainTabs.Controls.Add(Me.DetailsTab)
         Me.FilterCombo2.Location = New System.Drawing.Point(8, 8)
         Me.FilterCombo2.Name = "FilterCombo2"
@@ -580,6 +600,7 @@ Partial Class frmManager
         Me.DetailsTab.Controls.Add(Me.FilterCombo2)
         Me.RunButton.Location = New System.Drawing.Point(168, 8)
         Me.RunButton.Name = "RunButton"
+        Me.RunButton.Text = "Run"
         Me.RunButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailsTab.Controls.Add(Me.RunButton)
         Me.TargetCombo.Location = New System.Drawing.Point(328, 8)
@@ -652,6 +673,7 @@ Partial Class frmManager
         Me.DetailsTab.Controls.Add(Me.RegionSelector)
         Me.ApplyButton2.Location = New System.Drawing.Point(168, 92)
         Me.ApplyButton2.Name = "ApplyButton2"
+        Me.ApplyButton2.Text = "Run"
         Me.ApplyButton2.Size = New System.Drawing.Size(75, 23)
         Me.DetailsTab.Controls.Add(Me.ApplyButton2)
         Me.RegionComboBox2.Location = New System.Drawing.Point(328, 92)
@@ -668,14 +690,17 @@ Partial Class frmManager
         Me.DetailsTab.Controls.Add(Me.DescriptionCaption)
         Me.AbortButton.Location = New System.Drawing.Point(808, 92)
         Me.AbortButton.Name = "AbortButton"
+        Me.AbortButton.Text = "Go"
         Me.AbortButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailsTab.Controls.Add(Me.AbortButton)
         Me.refreshCommandButton.Location = New System.Drawing.Point(8, 120)
         Me.refreshCommandButton.Name = "refreshCommandButton"
+        Me.refreshCommandButton.Text = "Refresh"
         Me.refreshCommandButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailsTab.Controls.Add(Me.refreshCommandButton)
         Me.CancelButton.Location = New System.Drawing.Point(168, 120)
         Me.CancelButton.Name = "CancelButton"
+        Me.CancelButton.Text = "Research All"
         Me.CancelButton.Size = New System.Drawing.Size(75, 23)
         Me.DetailsTab.Controls.Add(Me.CancelButton)
         Me.HintControl.Location = New System.Drawing.Point(328, 120)
@@ -709,6 +734,7 @@ Partial Class frmManager
         Me.previewWebBrowser.Name = "previewWebBrowser"
         Me.DetailTab.Controls.Add(Me.previewWebBrowser)
         Me.TabOutput.Name = "TabOutput"
+        Me.TabOutput.Text = "Output/Input"
         Me.MainTabs.Controls.Add(Me.TabOutput)
         Me.ItemComboBox.Location = New System.Drawing.Point(8, 8)
         Me.ItemComboBox.Name = "ItemComboBox"
@@ -720,14 +746,17 @@ Partial Class frmManager
         Me.TabOutput.Controls.Add(Me.SortCombo)
         Me.SaveButton.Location = New System.Drawing.Point(328, 8)
         Me.SaveButton.Name = "SaveButton"
+        Me.SaveButton.Text = "Save"
         Me.SaveButton.Size = New System.Drawing.Size(75, 23)
         Me.TabOutput.Controls.Add(Me.SaveButton)
         Me.CopyButton.Location = New System.Drawing.Point(488, 8)
         Me.CopyButton.Name = "CopyButton"
+        Me.CopyButton.Text = "Copy"
         Me.CopyButton.Size = New System.Drawing.Size(75, 23)
         Me.TabOutput.Controls.Add(Me.CopyButton)
         Me.ResetButton.Location = New System.Drawing.Point(648, 8)
         Me.ResetButton.Name = "ResetButton"
+        Me.ResetButton.Text = "Reset"
         Me.ResetButton.Size = New System.Drawing.Size(75, 23)
         Me.TabOutput.Controls.Add(Me.ResetButton)
         Me.StatusLabel2.Location = New System.Drawing.Point(808, 8)
@@ -753,6 +782,7 @@ Partial Class frmManager
         Me.ValueTextBox.Multiline = True
         Me.ValueTextBox.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.OptionsTab.Name = "OptionsTab"
+        Me.OptionsTab.Text = "Settings"
         Me.MainTabs.Controls.Add(Me.OptionsTab)
         Me.SearchTextBox2.Location = New System.Drawing.Point(8, 8)
         Me.SearchTextBox2.Name = "SearchTextBox2"
@@ -760,10 +790,12 @@ Partial Class frmManager
         Me.OptionsTab.Controls.Add(Me.SearchTextBox2)
         Me.BrowseButton.Location = New System.Drawing.Point(168, 8)
         Me.BrowseButton.Name = "BrowseButton"
+        Me.BrowseButton.Text = "Browse"
         Me.BrowseButton.Size = New System.Drawing.Size(75, 23)
         Me.OptionsTab.Controls.Add(Me.BrowseButton)
         Me.SaveButton2.Location = New System.Drawing.Point(328, 8)
         Me.SaveButton2.Name = "SaveButton2"
+        Me.SaveButton2.Text = "Save"
         Me.SaveButton2.Size = New System.Drawing.Size(75, 23)
         Me.OptionsTab.Controls.Add(Me.SaveButton2)
         Me.SortCombo2.Location = New System.Drawing.Point(488, 8)
@@ -776,6 +808,7 @@ Partial Class frmManager
         Me.OptionsTab.Controls.Add(Me.GroupCombo)
         Me.ExpandButton.Location = New System.Drawing.Point(808, 8)
         Me.ExpandButton.Name = "ExpandButton"
+        Me.ExpandButton.Text = "Run"
         Me.ExpandButton.Size = New System.Drawing.Size(75, 23)
         Me.OptionsTab.Controls.Add(Me.ExpandButton)
         Me.BookmarkCheckBox.Location = New System.Drawing.Point(8, 36)
@@ -828,18 +861,22 @@ Partial Class frmManager
         Me.OptionsTab.Controls.Add(Me.ActiveCheckBox2)
         Me.ApplyButton.Location = New System.Drawing.Point(8, 92)
         Me.ApplyButton.Name = "ApplyButton"
+        Me.ApplyButton.Text = "Apply"
         Me.ApplyButton.Size = New System.Drawing.Size(75, 23)
         Me.OptionsTab.Controls.Add(Me.ApplyButton)
         Me.refreshButton.Location = New System.Drawing.Point(168, 92)
         Me.refreshButton.Name = "refreshButton"
+        Me.refreshButton.Text = "Refresh"
         Me.refreshButton.Size = New System.Drawing.Size(75, 23)
         Me.OptionsTab.Controls.Add(Me.refreshButton)
         Me.ProcessLinkLabel.Location = New System.Drawing.Point(328, 92)
         Me.ProcessLinkLabel.Name = "ProcessLinkLabel"
+        Me.ProcessLinkLabel.Text = "https://www.social.example/pages/app-talk/100000000000000"
         Me.ProcessLinkLabel.Size = New System.Drawing.Size(150, 21)
         Me.OptionsTab.Controls.Add(Me.ProcessLinkLabel)
         Me.ResearchLinkLabel.Location = New System.Drawing.Point(488, 92)
         Me.ResearchLinkLabel.Name = "ResearchLinkLabel"
+        Me.ResearchLinkLabel.Text = "http://www.partner.example"
         Me.ResearchLinkLabel.Size = New System.Drawing.Size(150, 21)
         Me.OptionsTab.Controls.Add(Me.ResearchLinkLabel)
         Me.SettingsLinkLabel.Location = New System.Drawing.Point(648, 92)
