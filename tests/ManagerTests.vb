@@ -53,6 +53,22 @@ Public Class ManagerTests
     End Sub
 
     <Fact>
+    Public Sub LinksOpenTheirAddressesInTheBrowser()
+        Run("", Sub()
+                    Dim f = Open()
+                    For Each name In {"ProcessLinkLabel", "ResearchLinkLabel"}
+                        Dim link = Find(Of LinkLabel)(f, name)
+                        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+                    Next
+                    For i As Integer = 1 To 50
+                        If File.Exists("xdg-open.log") AndAlso File.ReadAllLines("xdg-open.log").Length = 2 Then Exit For
+                        Threading.Thread.Sleep(100)
+                    Next
+                    Assert.Equal({"http://www.partner.example", "https://www.social.example/pages/app-talk/100000000000000"}, File.ReadAllLines("xdg-open.log").OrderBy(Function(l) l))
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BrowsePutsTheChosenFileIntoThePathBox()
         Run("", Sub()
                     Dim f = Open()

@@ -21,10 +21,10 @@ Module Ui
                                     timer.Start()
                                     body()
                                     timer.Stop()
-                                    RemoveHandler Application.ThreadException, AddressOf RecordError
                                 Catch ex As Exception
                                     failure = ex
                                 Finally
+                                    RemoveHandler Application.ThreadException, AddressOf RecordError
                                     For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
                                         f.Dispose()
                                     Next
