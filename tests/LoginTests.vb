@@ -77,6 +77,12 @@ Public Class LoginTests
                             Assert.Equal("secret", box.Text)
                             see.Checked = False
                             Assert.Equal("*"c, box.PasswordChar)
+                            ' A typed password stays as typed while it is shown and masked again.
+                            box.Text = "typed"
+                            see.Checked = True
+                            Assert.Equal("typed", box.Text)
+                            see.Checked = False
+                            Assert.Equal("typed", box.Text)
                         End Sub)
     End Sub
 

@@ -51,7 +51,7 @@ Module TextCodec
         Friend PageStart, PageEnd, PageCount, PageSize, RecordStart, RecordEnd, RecordCount, Offset, Depth, TotalRows As Long
         Friend RowCap, RowBase, CacheHits, CacheMisses, CacheSize, CacheExpiry, CacheLevel As Long
         Friend ResultOffset, ResultLimit, ResultTotal, ResultCount As Long
-        Friend UpdateCount, UpdateStart, UpdateEnd, UpdateTotal, ColumnWidth, KeywordIndex, UrlIndex As Long
+        Friend UpdateEnd, UpdateTotal, ColumnWidth, KeywordIndex, UrlIndex As Long
         Friend CurrentIndex, RowExtra, CacheStamp, CacheFlags As Integer
         Friend CurrentUrl, ConnectionString, CacheName, CacheOwner, CacheSource, CacheKey As String
         ' The CATEGORY table's columns: name, id, and the country it belongs to.

@@ -12,7 +12,7 @@ Module TextResources
         If Len(text) = 0 Or IsNothing(text) Or IsDBNull(text) Then
             Return text
         End If
-        text.Trim()
+        text = text.Trim()
         text = Replace(text, "", "")
         text = Replace(text, "", "")
         text = Replace(text, "", "")

@@ -26,19 +26,19 @@ Public Class Common
             sDate = sDate & oDate.Day
         End If
 
-        ' A mode other than "1" or "0" leaves the hour at 0, the same as POS.
+        ' A mode other than "1" or "0" leaves the hour at 0, the same as POS. NEG is the end of the
+        ' day, as hour 24 is no valid time.
         If sMode = CStr(POS) Then
             dHour = 0
         ElseIf sMode = CStr(NEG) Then
-            dHour = 24
+            Return sDate & " 23:59:59"
         End If
 
-        Common_ConvertDate2MySqlDate = sDate & " " & dHour & ":00:00'"
+        Common_ConvertDate2MySqlDate = sDate & " " & dHour & ":00:00"
     End Function
 
     Public Function Common_DataTypeRequireQuote(ByVal sDt As String) As Boolean
 
-        MsgBox(sDt)
         ' Comparison is case-sensitive, so "TINYTEXT" returns False.
         If sDt = "string" Then
             Common_DataTypeRequireQuote = True

@@ -144,9 +144,9 @@ Partial Public Class frmManager
         For i As Integer = 0 To GetResultsGrid().Rows.Count - 1
             If GetResultsGrid().Rows.Item(i).Cells.Item("DgvDataCol" & "_Select").Value = False Then
                 x = x + 1
-                ' CDbl needs numeric combo text. The default "Only website+quantity" text that
-                ' FillOpt puts in the combo is not numeric, so a number has to be picked first.
-                If x <= CDbl(Url_Others_Interface_cmbValue1UrlList_Get()) Then
+                ' Val reads the default "Only website+quantity" text that FillOpt puts in the combo
+                ' as 0, so no row is checked until a number is picked.
+                If x <= Val(Url_Others_Interface_cmbValue1UrlList_Get()) Then
                     GetResultsGrid().Rows(i).Cells("DgvDataCol" & "_Select").Value = True
                 End If
             End If

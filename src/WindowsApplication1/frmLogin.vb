@@ -243,11 +243,6 @@ Partial Public Class frmLogin
         Else
             txtPassword.PasswordChar = "*"
         End If
-        If Login_Interface_chkSeePassword_Get = True Then
-            Login_Interface_txtPassword_Fill(Login_Process_ConvertToPasswordMode(False))
-        Else
-            Login_Interface_txtPassword_Fill(Login_Process_ConvertToPasswordMode(True))
-        End If
     End Sub
 
     Private Sub btnLogin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLogin.Click

@@ -54,14 +54,15 @@ Partial Public Class frmManager
 
         Dim iIndex As Long = 0
 
-        Dim sFileValue1() As String = Nothing 'Access_Value1
+        Dim sFileValue1() As String = {} 'Access_Value1
         Dim sFileIndex() As String = Nothing 'Access_Value2
         Dim sFileNote() As String = Nothing 'Access_Value3
 
         For Each sLine In sFileContent
             iIndex += 1
 
-            If iIndex >= _state.ResultCount Then
+            ' With no settings row for the catalog (ResultOffset -1) no line is read.
+            If iIndex >= _state.ResultCount And _state.ResultOffset > -1 Then
                 ' ResultOffset, ResultLimit and ResultTotal are zero-based positions into the
                 ' tab-split fields of the line.
                 Dim sArray() As String = sLine.Split(vbTab)
@@ -203,7 +204,7 @@ Partial Public Class frmManager
             'Check IS
             Dim bCheck2 As Boolean
 
-            bCheck2 = Not IsDBNull(Keyword_Report_Interface_cmbValue1KeywordMain_Get())
+            bCheck2 = IsDBNull(Keyword_Report_Interface_cmbValue1KeywordMain_Get())
             If bCheck2 = True Then GoTo LB_WARNING
         End If
 

@@ -193,7 +193,7 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub UrlType_Event_Process_Update()
-        If UrlType_Helper_IsUrlTypeAvailable(UrlType_Interface_cmbUrlType_Get()) Then
+        If Not UrlType_Helper_IsUrlTypeAvailable(UrlType_Interface_cmbUrlType_Get()) Then
             MsgBox("Url Type Does Not Exist")
             Exit Sub
         End If

@@ -31,6 +31,7 @@ Partial Public Class frmManager
 
         ' The delete runs first, then the form is cleared, then the list is reloaded so the
         ' removed category no longer appears.
+        _state.PageCount = _Long_UrlTypeId
         UrlType_Process_Delete()
         UrlType_Process_Clear()
         LoadUrlTypeData()
@@ -172,14 +173,14 @@ Partial Public Class frmManager
     ''' </summary>
     Public Function UrlType_Helper_IsUrlTypeAvailable(ByVal sUrlType As String) As Boolean
         Dim _Id_Exists As Boolean = False
-        ' The result is True only when the query returns no rows.
+        ' The result is True only when the query returns rows.
         UrlType_Helper_IsUrlTypeAvailable = False
 
         Dim _Str_Sql As String = "" & Replace(sUrlType, "'", "''") & "" & CStr(currentId)
         Db_Data_Execute("", _Str_Sql)
 
         _Id_Exists = Database.ResultTable.Rows.Count > 0
-        If _Id_Exists Then
+        If Not _Id_Exists Then
             Exit Function
         Else
             UrlType_Helper_IsUrlTypeAvailable = True

@@ -43,6 +43,8 @@ Partial Public Class frmManager
         commandText = "DELETE FROM LINKS WHERE Note = '" & _state.PageCount
         If sMode = "Accepted" Then
             commandText = commandText & AssemblyResolver.ComposeText(1, 7L, 1261705279)
+        Else
+            commandText = commandText & "'"
         End If
 
         Db_Data_Execute("ManagerUrls", commandText)

@@ -56,6 +56,7 @@ Partial Public Class frmManager
         ' This branch reads a second dropdown as well, so it also runs when the other list shows
         ' "Open...", whatever this list shows.
         If Url_List_Interface_CmbCommandUrlList_Get() = "Whois" Or _
+        Url_List_Interface_CmbCommandUrlList_Get() = "View" Or _
         Url_Others_Order_Interface_CmbCommandUrlOthers_Get() = "Open..." Then
             Url_Others_View_Event_View()
             Exit Sub

@@ -163,7 +163,7 @@ Partial Public Class frmManager
         Guid(0) = AssemblyResolver.ComposeText(1, 3L, 1261706423)
         Guid(1) = sName
         Guid(2) = AssemblyResolver.ComposeText(4, 5L, 1261709414)
-        Guid(3) = _state.CacheKey
+        Guid(3) = Replace(_state.CacheKey, "'", "''")
         Guid(4) = AssemblyResolver.ComposeText(5, 1L, 1261707611)
         Db_Data_Execute(AssemblyResolver.ComposeText(1, 12L, 1261713331), String.Concat(Guid))
     End Sub
@@ -174,7 +174,7 @@ Partial Public Class frmManager
         Guid(0) = AssemblyResolver.ComposeText(8, 1L, 1261710427)
         Guid(1) = CStr(currentId)
         Guid(2) = AssemblyResolver.ComposeText(2, 10L, 1261700228)
-        Guid(3) = _state.CacheKey
+        Guid(3) = Replace(_state.CacheKey, "'", "''")
         Guid(4) = AssemblyResolver.ComposeText(7, 13L, 1261713329)
         Db_Data_Execute(AssemblyResolver.ComposeText(0, 7L, 1261713303), String.Concat(Guid))
         Dim flgFind As Boolean = (Database.ResultTable.Rows.Count > 0)

@@ -178,7 +178,7 @@ Partial Public Class frmManager
 
         For y = 0 To GetResultsGrid().Rows.Count - 1
             If GetResultsGrid().Rows.Item(y).Cells(AssemblyResolver.ComposeText(2, 11L, 1261705093)).Value = True Then
-                commandText = AssemblyResolver.ComposeText(2, 9L, 1261705636) & TextResources.ExtractKeyword(CStr(GetResultsGrid().Rows.Item(y).Cells(AssemblyResolver.ComposeText(7, 8L, 1261706197)).Value)) & AssemblyResolver.ComposeText(0, 13L, 1261700061) & AssemblyResolver.ComposeText(7, 0L, 1261700277) & GetResultsGrid().Rows.Item(y).Cells(AssemblyResolver.ComposeText(1, 10L, 1261710538)).Value
+                commandText = AssemblyResolver.ComposeText(2, 9L, 1261705636) & Replace(TextResources.ExtractKeyword(CStr(GetResultsGrid().Rows.Item(y).Cells(AssemblyResolver.ComposeText(7, 8L, 1261706197)).Value)), "'", "''") & AssemblyResolver.ComposeText(0, 13L, 1261700061) & AssemblyResolver.ComposeText(7, 0L, 1261700277) & GetResultsGrid().Rows.Item(y).Cells(AssemblyResolver.ComposeText(1, 10L, 1261710538)).Value
                 Db_Data_Execute(AssemblyResolver.ComposeText(4, 11L, 1261713341), commandText)
             End If
         Next

@@ -38,7 +38,7 @@ Partial Public Class frmManager
             End If
 
             If Me.CurrentRowCount > -1 Then
-                Me._state.ConnectionString = Category_Helper_GetCategoryNameFromId(Me._state.RecordStart)
+                Me._state.ConnectionString = Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount)
                 Me._state.RecordEnd = Me._state.RecordStart
                 Category_Process_GoToCategory(Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount))
                 Category_Process_Fill()
@@ -132,6 +132,8 @@ Partial Public Class frmManager
     Public Sub Bookmark_Process_ViewModeUpdateCheckedChanged()
         Dim sViewMode As String
         Dim sSQL As String
+        ' 1 is the compact view, which Bookmark_Process_Initialize restores at load.
+        sViewMode = If(SortKey = strMINI, "1", "0")
 
         sSQL = AssemblyResolver.ComposeText(4, 0L, 1261708350) & sViewMode & AssemblyResolver.ComposeText(3, 12L, 1261708361)
         Db_Data_Execute(AssemblyResolver.ComposeText(1, 9L, 1261713336), sSQL)

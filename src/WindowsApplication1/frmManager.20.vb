@@ -61,21 +61,21 @@ Partial Public Class frmManager
                 x = AssemblyResolver.ComposeText(4, 7L, 1261699760) & CStr(currentId) &
                     AssemblyResolver.ComposeText(4, 9L, 1261710342) & CStr(_state.Offset) &
                     AssemblyResolver.ComposeText(0, 15L, 1261709410) &
-                    GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(1, 11L, 1261706195)).Value &
+                    QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(1, 11L, 1261706195)).Value) &
                     AssemblyResolver.ComposeText(2, 8L, 1261704166) &
-                    GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(2, 12L, 1261705097)).Value &
+                    QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(2, 12L, 1261705097)).Value) &
                     AssemblyResolver.ComposeText(6, 8L, 1261704162) &
-                    GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(8, 2L, 1261699362)).Value &
+                    QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(8, 2L, 1261699362)).Value) &
                     AssemblyResolver.ComposeText(2, 10L, 1261710767) &
-                    GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(3, 8L, 1261699385)).Value &
+                    QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(3, 8L, 1261699385)).Value) &
                     AssemblyResolver.ComposeText(7, 6L, 1261709413) &
-                    GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(0, 1L, 1261705208)).Value &
+                    QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(0, 1L, 1261705208)).Value) &
                     AssemblyResolver.ComposeText(2, 4L, 1261710767) &
                     v &
                     AssemblyResolver.ComposeText(0, 3L, 1261699330) &
-                    w &
+                    QuoteCellText(w) &
                     AssemblyResolver.ComposeText(2, 0L, 1261699343) &
-                    GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(3, 8L, 1261705192)).Value &
+                    QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(3, 8L, 1261705192)).Value) &
                     AssemblyResolver.ComposeText(7, 5L, 1261707609)
 
                 Db_Data_Execute(3, x)
@@ -136,7 +136,7 @@ Partial Public Class frmManager
             ' ***********************************************************
             ' recover
 
-            x = Not CBool(GetResultsGrid().Rows(v).Cells("CheckBoxColumn").Value)
+            x = CBool(GetResultsGrid().Rows(v).Cells("CheckBoxColumn").Value)
 
             If x Then
 

@@ -106,7 +106,7 @@ Partial Public Class frmManager
         Dim iLine As Integer
         For iLine = 0 To ResultsGrid.Rows.Count - 2
 
-            Db_Data_Execute("", "INSERT INTO UrlResearch (Keyword1, Url, Keyword3, Keyword2) SELECT " & UrlResearch_Scrape_Interface_chkAllResearch_Get() & ", " & "" & ResultsGrid.Rows(iLine).Cells("URL-Google").Value)
+            Db_Data_Execute("", "INSERT INTO UrlResearch (Keyword1, Url, Keyword3, Keyword2) SELECT " & UrlResearch_Scrape_Interface_chkAllResearch_Get() & ", " & "" & QuoteCellText(ResultsGrid.Rows(iLine).Cells("URL-Google").Value))
 
         Next
     End Sub
@@ -137,7 +137,7 @@ Partial Public Class frmManager
 
     Public Sub UrlResearch_Edit_Process_FillFromGrid()
         ' ## Aim: Fill End Edit Panel by the line DataGridView
-        If IsNothing(ResultsGrid.CurrentRow.Cells("URL-Google").Value) = False Then
+        If IsNothing(ResultsGrid.CurrentRow.Cells("URL-Google").Value) = False And IsDBNull(ResultsGrid.CurrentRow.Cells("URL-Google").Value) = False Then
             UrlResearch_Interface_txtUrlUrlResearch_Fill(ResultsGrid.CurrentRow.Cells("URL-Google").Value)
         End If
         If IsDBNull(ResultsGrid.CurrentRow.Cells("alexa").Value) = False Then

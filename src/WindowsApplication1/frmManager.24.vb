@@ -19,7 +19,7 @@ Partial Public Class frmManager
         Db_Data_Execute("delete from tblKeyword", strKeyword)
 
         For intKeywordIndex As Integer = 0 To Global.Support.Database.ResultTable.Rows.Count - 1
-            If Not IsNothing(Global.Support.Database.ResultTable.Rows(intKeywordIndex)("Keyword")) Then
+            If Not IsDBNull(Global.Support.Database.ResultTable.Rows(intKeywordIndex)("Keyword")) Then
                 UrlResearch_Interface_cmbValue1UrlResearch_Add(Global.Support.Database.ResultTable.Rows(intKeywordIndex)("Keyword"))
             End If
         Next
@@ -34,9 +34,6 @@ Partial Public Class frmManager
         UrlResearch_Interface_cmbValue2UrlResearch_Fill("Check All")
 
         UrlResearch_Interface_cmbValue3UrlResearch_Clear()
-        UrlResearch_Interface_cmbValue3UrlResearch_Add("Not")
-        UrlResearch_Interface_cmbValue3UrlResearch_Add("Maybe")
-
         UrlResearch_Interface_cmbValue3UrlResearch_Add("Not")
         UrlResearch_Interface_cmbValue3UrlResearch_Add("Maybe")
 
@@ -146,10 +143,10 @@ Partial Public Class frmManager
                 Db_Data_Execute("delete from tblKeyword", strSQL)
 
                 If Global.Support.Database.ResultTable.Rows.Count > 0 Then
-                    MergeCount = Global.Support.Database.ResultTable.Rows.Count
                     For intKeywordIndex As Integer = 0 To Global.Support.Database.ResultTable.Rows.Count - 1
-                        If Not IsNothing(Global.Support.Database.ResultTable.Rows(intKeywordIndex)("Keyword")) Then
+                        If Not IsDBNull(Global.Support.Database.ResultTable.Rows(intKeywordIndex)("Keyword")) Then
                             Array_Add(MergeColumns, CStr(Global.Support.Database.ResultTable.Rows.Item(intKeywordIndex)("Keyword")))
+                            MergeCount += 1
                         End If
                     Next
                 End If

@@ -63,11 +63,12 @@ Partial Public Class frmManager
                     Else
                         ln_LenUrl = 0
                     End If
-                    ln_LenLink = str_A.IndexOf(arrUrl(1))
+                    ln_LenLink = If(ln_LenUrl > -1, str_A.IndexOf(arrUrl(1), CInt(ln_LenUrl + arrUrl(0).Length)), -1)
 
-                    ' The end marker must come after the start marker, or Substring throws. For
-                    ' example, a 3-char start marker at index 5 and an end marker at 20 give
-                    ' Substring(8, 12). If either marker is missing, the link is kept untrimmed.
+                    ' The end marker is looked for after the start marker, so Substring gets a
+                    ' length of 0 or more. For example, a 3-char start marker at index 5 and an end
+                    ' marker at 20 give Substring(8, 12). If either marker is missing, the link is
+                    ' kept untrimmed.
                     If ln_LenUrl > -1 And ln_LenLink > -1 Then
                         reResult = True
                         str_A = str_A.Substring(CInt(ln_LenUrl + arrUrl(0).Length), CInt(ln_LenLink - ln_LenUrl - arrUrl(0).Length))

@@ -101,7 +101,7 @@ Partial Public Class frmManager
     Function UrlResearch_GetSearchEngineResults_Process_IsAvailableInUrl(ByVal sUrl As String) As Boolean
         Dim Result As Boolean = False
 
-        commandText = AssemblyResolver.ComposeText(1, 1L, 1261701468) & TextResources.ExtractKeyword(sUrl) & AssemblyResolver.ComposeText(3, 2L, 1261709682) & currentId
+        commandText = AssemblyResolver.ComposeText(1, 1L, 1261701468) & Replace(TextResources.ExtractKeyword(sUrl), "'", "''") & AssemblyResolver.ComposeText(3, 2L, 1261709682) & currentId
         Db_Data_Execute(AssemblyResolver.ComposeText(5, 9L, 1261713298), commandText)
         Dim iRowCount As Boolean = Database.ResultTable.Rows.Count > 0
         If iRowCount = True Then Result = True

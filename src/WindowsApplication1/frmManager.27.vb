@@ -65,8 +65,7 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub UrlResearch_Scrape_Process_Start()
-        ' Both values are parsed whatever the command, so they must be numeric even where
-        ' validation only checks them for "scrape".
+        ' Both values are parsed whatever the command, so validation checks them for every command.
         Me._state.RowCap = CLng(UrlResearch_Interface_cmbValue3UrlResearch_Get())
         Me._state.RowBase = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
 
@@ -118,7 +117,7 @@ Partial Public Class frmManager
         ElseIf (UrlResearch_Interface_cmbValue2UrlResearch_Get() = "") Then
             MsgBox("input empty")
             blnValid = False
-        ElseIf (UrlResearch_Command_Interface_CmbCommandUrlResearch_Get() = "scrape") Then
+        Else
             If Not IsNumeric(UrlResearch_Interface_cmbValue3UrlResearch_Get()) Then
                 MsgBox("no from page")
                 blnValid = False
@@ -140,9 +139,9 @@ Partial Public Class frmManager
 
         Dim index As Integer = 0
         For index = 0 To Me._state.CacheTable.Rows.Count - 1
-            ' The pattern is the column name followed by the stored value, with no wildcards
-            ' added. Quotes are doubled before it is embedded.
-            sSql = "sbk-web_address" + Me._state.CacheTable.Rows.Item(index).Item("sbk-web_address").ToString
+            ' The pattern is the stored value, with no wildcards added. Quotes are doubled before it
+            ' is embedded.
+            sSql = Me._state.CacheTable.Rows.Item(index).Item("sbk-web_address").ToString
             Db_Data_Execute(Support.AssemblyResolver.ComposeText(0, 9L, 1261713330), "update scraper_results2 set processed_code = 10 where address like'" + CStr(sSql).Replace("'", "''") + "'")
         Next
 
@@ -195,7 +194,7 @@ Partial Public Class frmManager
             sSql = "select * from [sbk-web_address] where [sbk-web_address] like '%" + arrService(index).Replace("'", "''") + "%'"
             Db_Data_Execute(Support.AssemblyResolver.ComposeText(8, 5L, 1261713311), sSql)
             If Support.Database.ResultTable.Rows.Count = 0 Then
-                Dim str As String = "select * from [sbk-web_address] where [sbk-web_address] like '%" + arrService(index).Replace("'", "''")
+                Dim str As String = "select * from [sbk-web_address] where [sbk-web_address] like '%" + arrService(index).Replace("'", "''") + "%'"
                 Db_Data_Execute(Support.AssemblyResolver.ComposeText(8, 5L, 1261713311), str)
             End If
         Next

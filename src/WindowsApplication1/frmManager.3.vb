@@ -192,7 +192,7 @@ Namespace WindowsApplication1
             Country_Process_FillOpt()
             Country_Process_Fill()
             Url_Process_FillNote()
-            Category_Process_GoToCategory(Country_Interface_CmbCountry_Get())
+            Country_Process_GoToCountry(Country_Interface_CmbCountry_Get())
         End Sub
 
         '#############################################################################
@@ -247,15 +247,16 @@ Namespace WindowsApplication1
             Country_Edit_Interface_CmbCountryEdit_Add(Db_Cst_TextAdd)
             Country_Edit_Interface_CmbCountryEdit_Add(Db_Cst_TextUpdate)
             Country_Edit_Interface_CmbCountryEdit_Add(Db_Cst_TextDelete)
+            Country_Edit_Interface_CmbCountryEdit_Add(Db_Cst_TextClear)
         End Sub
         '###############################################################
         '###         ADD
         '###############################################################
         Public Sub Country_Edit_Process_Add()
             Dim sSql As String
-            ' The constant is followed directly by the escaped name and ")", so it must end
+            ' The constant is followed directly by the escaped name and "')", so it must end
             ' exactly where the name value starts.
-            sSql = Db_Cst_TextInsertCountry & Replace(Country_Interface_CmbCountry_Get(), "'", "''") & ")"
+            sSql = Db_Cst_TextInsertCountry & Replace(Country_Interface_CmbCountry_Get(), "'", "''") & "')"
             Db_Data_Execute(Db_Table_Country, sSql)
         End Sub
         '###############################################################

@@ -53,7 +53,7 @@ Partial Public Class frmManager
             sText = {"No files at row ",
                                  CStr(lRow),
                                  strASTERISK,
-                                 ResultsGrid.Rows(lRow).Cells("UrlToLoad").Value.ToString(),
+                                 CStr(ResultsGrid.Rows(lRow).Cells("UrlToLoad").Value),
                                  strSINGLEQUOTE}
             MsgBox(String.Concat(sText))
             UrlResearch_AddSelected_Helper_IsValid = False
@@ -88,7 +88,7 @@ Partial Public Class frmManager
             ' The division gives a Double that is rounded into the Integer. For a working area of
             ' 1920 and a width of 900, x is 510.
             Dim x As Integer = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
-            Dim y As Point = New Point(x, Screen.PrimaryScreen.WorkingArea.Width - Me.Width)
+            Dim y As Point = New Point(x, Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height)
             Me.Location = y
 
             GetMainTabs().Width = GetMainTabs().Width - 100
@@ -132,8 +132,8 @@ Partial Public Class frmManager
             Dim y As Point = New Point(x, Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height)
             Me.Location = y
 
-            GetMainTabs().Top = GetMainTabs().Top + 100
-            MainTabControl.Top = MainTabControl.Top + 120
+            GetMainTabs().Width = GetMainTabs().Width + 100
+            MainTabControl.Width = MainTabControl.Width + 120
 
             RefreshButton.Visible = True
             FilterComboBox2.Visible = True

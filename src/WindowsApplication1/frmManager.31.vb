@@ -229,7 +229,7 @@ Partial Public Class frmManager
             If tmpCondition = True Then
                 ' A row is taken only when it is checked and its Keywords cell is non-blank after
                 ' trimming. The value collected is the row's Url cell.
-                tmpCondition2 = CStr(ResultsGrid.Rows(tmpCounter).Cells("Keywords").Value).Trim.Length > 0
+                tmpCondition2 = Convert.ToString(ResultsGrid.Rows(tmpCounter).Cells("Keywords").Value).Trim.Length > 0
                 If tmpCondition2 = True Then
                     Array_Add(_state.TagValues, (ResultsGrid.Rows(tmpCounter).Cells("Url").Value))
                 End If

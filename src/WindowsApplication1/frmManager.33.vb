@@ -127,11 +127,12 @@ Partial Public Class frmManager
 			 AssemblyResolver.ComposeText(6, 4L, 1261713328)
 			Db_Data_Execute(AssemblyResolver.ComposeText(3, 9L, 1261713300), sSqlCommand)
 
-			' When no row comes back, iFunctionSearchID keeps the value from the previous import
-			' row, or 0 on the first pass.
+			' When no row comes back, the import row links no references.
 			bAddRecordCount = (Database.ResultTable.Rows.Count > 0)
 			If bAddRecordCount Then
 				iFunctionSearchID = CLng(Database.ResultTable.Rows(0)(AssemblyResolver.ComposeText(4, 4L, 1261710478)))
+			Else
+				Continue For
 			End If
 
 			sSqlCommand = AssemblyResolver.ComposeText(7, 7L, 1261728098) & addTable.Rows(iAddIncrement)(AssemblyResolver.ComposeText(0, 0L, 1261710474))

@@ -49,23 +49,23 @@ Partial Public Class frmManager
                 text3 = CStr(ReportTable.Rows(CInt(_state.KeywordIndex)).Item(""))
             End If
             If FunctionImport_Helper_IsKeywordAvailable() = False Then
-                sql = CStr("" & ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & text1 & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & text2 & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & text3 & "")
+                sql = CStr("" & QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & QuoteCellText(text1) & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & QuoteCellText(text2) & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & QuoteCellText(text3) & "")
                 Db_Data_Execute("", sql)
             Else
-                sql = CStr("" & ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" & text1 & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" & text2 & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" & text3 & "" & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item("") & "" & "" &
-                    ReportTable.Rows(CInt(_state.KeywordIndex)).Item(""))
+                sql = CStr("" & QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" & QuoteCellText(text1) & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" & QuoteCellText(text2) & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" & QuoteCellText(text3) & "" & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")) & "" & "" &
+                    QuoteCellText(ReportTable.Rows(CInt(_state.KeywordIndex)).Item("")))
                 Db_Data_Execute("", sql)
             End If
         Next
@@ -88,24 +88,24 @@ Partial Public Class frmManager
                 text5 = ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString
             End If
             If FunctionImport_Helper_IsUrlAvailable() = False Then
-                sql = CStr("INSERT INTO  tblCustomUrls values(" & ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "")
+                sql = CStr("INSERT INTO  tblCustomUrls values(" & QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim) & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim) & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim) & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "")
                 Db_Data_Execute("", sql)
             Else
-                sql = CStr("" & ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim & "" & "" &
-                    text4 & "" & "" & text5 & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))("") & "" & "" &
-                    ReportResultTable.Rows(CInt(_state.UrlIndex))(""))
+                sql = CStr("" & QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim) & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim) & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("").ToString.Trim) & "" & "" &
+                    QuoteCellText(text4) & "" & "" & QuoteCellText(text5) & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")) & "" & "" &
+                    QuoteCellText(ReportResultTable.Rows(CInt(_state.UrlIndex))("")))
                 Db_Data_Execute("", sql)
             End If
         Next

@@ -17,11 +17,11 @@ Namespace WindowsApplication1
             Dim Available As Boolean = False
 
             Dim SQL As String
-            SQL = AssemblyResolver.ComposeText(5, 14L, 1261731119) & ReportTable.Rows(CInt(_state.UpdateCount))(AssemblyResolver.ComposeText(0, 1L, 1261705099)) &
+            SQL = AssemblyResolver.ComposeText(5, 14L, 1261731119) & ReportTable.Rows(CInt(_state.KeywordIndex))(AssemblyResolver.ComposeText(0, 1L, 1261705099)) &
                 AssemblyResolver.ComposeText(0, 15L, 1261731171) & AssemblyResolver.ComposeText(2, 2L, 1261731365) &
-                ReportTable.Rows(CInt(_state.UpdateCount))(AssemblyResolver.ComposeText(1, 8L, 1261710386)) &
+                ReportTable.Rows(CInt(_state.KeywordIndex))(AssemblyResolver.ComposeText(1, 8L, 1261710386)) &
                 AssemblyResolver.ComposeText(7, 14L, 1261728011) & AssemblyResolver.ComposeText(2, 6L, 1261731176) &
-                ReportTable.Rows(CInt(_state.UpdateCount))(AssemblyResolver.ComposeText(3, 4L, 1261707428))
+                ReportTable.Rows(CInt(_state.KeywordIndex))(AssemblyResolver.ComposeText(3, 4L, 1261707428))
 
             Db_Data_Execute(AssemblyResolver.ComposeText(2, 5L, 1261713301), SQL)
 
@@ -39,11 +39,11 @@ Namespace WindowsApplication1
             Dim Available As Boolean = False
 
             Dim SQL As String
-            SQL = AssemblyResolver.ComposeText(7, 10L, 1261701466) & AssemblyResolver.NormalizeText(CStr(ReportResultTable.Rows(CInt(_state.UpdateStart))(AssemblyResolver.ComposeText(4, 11L, 1261706198))), 109, 56) &
+            SQL = AssemblyResolver.ComposeText(7, 10L, 1261701466) & AssemblyResolver.NormalizeText(CStr(ReportResultTable.Rows(CInt(_state.UrlIndex))(AssemblyResolver.ComposeText(4, 11L, 1261706198))), 109, 56) &
                 AssemblyResolver.ComposeText(8, 13L, 1261731179) & AssemblyResolver.ComposeText(3, 10L, 1261731545) &
-                ReportResultTable.Rows(CInt(_state.UpdateStart))(AssemblyResolver.ComposeText(0, 14L, 1261710474)) &
+                ReportResultTable.Rows(CInt(_state.UrlIndex))(AssemblyResolver.ComposeText(0, 14L, 1261710474)) &
                 AssemblyResolver.ComposeText(2, 0L, 1261728014) & AssemblyResolver.ComposeText(7, 1L, 1261731181) &
-                ReportResultTable.Rows(CInt(_state.UpdateStart))(AssemblyResolver.ComposeText(3, 10L, 1261707428))
+                ReportResultTable.Rows(CInt(_state.UrlIndex))(AssemblyResolver.ComposeText(3, 10L, 1261707428))
 
             Db_Data_Execute(AssemblyResolver.ComposeText(8, 10L, 1261713311), SQL)
 

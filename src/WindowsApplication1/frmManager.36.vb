@@ -244,8 +244,7 @@ Partial Public Class frmManager
         GetSaveButton2().Visible = True
         GetFooterLabel2().Text = cExclude
 
-        ' The width and header text below still apply when the column is shown later.
-        GetEntryGrid().Columns(cExclude).Visible = False
+        GetEntryGrid().Columns(cExclude).Visible = True
 
         GetEntryGrid().Columns(cExclude).Width = 300
 

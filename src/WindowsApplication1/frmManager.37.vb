@@ -90,9 +90,9 @@ Partial Public Class frmManager
             Return False
         End If
 
-        If Not IsDBNull(SettingOption_Path_Interface_cmbSettingOption2_Get()) Or _
-           Not IsDBNull(SettingOption_Path_Interface_cmbSettingOption3_Get()) Or _
-           Not IsDBNull(SettingOption_Path_Interface_cmbSettingOption4_Get()) Or _
+        If Not IsNumeric(SettingOption_Path_Interface_cmbSettingOption2_Get()) Or _
+           Not IsNumeric(SettingOption_Path_Interface_cmbSettingOption3_Get()) Or _
+           Not IsNumeric(SettingOption_Path_Interface_cmbSettingOption4_Get()) Or _
            Not IsNumeric(SettingOption_Path_Interface_cmbSettingOption5_Get()) Then
 
             MsgBox("You have chosen incorrect settings for particular report! It must look like that!")
@@ -144,7 +144,7 @@ Partial Public Class frmManager
     Public Function Mode_Helper_IsCountryValid() As Boolean
 
         commandText = MANAGER_COUNTRY_SELECT
-        Db_Data_Execute(MANAGER_COUNTRY_DELETE, commandText)
+        Db_Data_Execute(AssemblyResolver.ComposeText(6, 12L, 1261713297), commandText)
 
         If Database.ResultTable.Rows.Count > 0 Then
 
@@ -170,8 +170,8 @@ Partial Public Class frmManager
 
     Public Function Mode_Helper_IsCategoryValid() As Boolean
 
-        commandText = MANAGER_UPDATE_CATEGORY & CStr(_state.RecordEnd)
-        Db_Data_Execute(MANAGER_CATEGORY_SELECT, commandText)
+        commandText = MANAGER_CATEGORY_SELECT & CStr(_state.RecordEnd)
+        Db_Data_Execute(AssemblyResolver.ComposeText(6, 12L, 1261713297), commandText)
 
         If Database.ResultTable.Rows.Count > 0 Then
 
@@ -197,8 +197,8 @@ Partial Public Class frmManager
 
     Public Function Mode_Helper_IsKeywordValid() As Boolean
 
-        commandText = MANAGER_KEYWORD_DELETE
-        Db_Data_Execute(MANAGER_KEYWORD_SELECT, commandText)
+        commandText = MANAGER_KEYWORD_SELECT
+        Db_Data_Execute(AssemblyResolver.ComposeText(6, 12L, 1261713297), commandText)
 
         If Database.ResultTable.Rows.Count > 0 Then
 

@@ -150,9 +150,9 @@ Partial Public Class frmManager
         bAvailable = Database.ResultTable.Rows.Count > 0
 
         If bAvailable Then
-            bIsUsernameKnown = Not IsNothing(Database.ResultTable.Rows(0)("username"))
+            bIsUsernameKnown = Not IsDBNull(Database.ResultTable.Rows(0)("username"))
 
-            If bIsUsernameKnown Then
+            If bIsUsernameKnown And Not IsDBNull(Database.ResultTable.Rows(0)("login_automatically")) Then
                 Login_Interface_chkLoginAutomatically_Fill(CBool(Database.ResultTable.Rows(0)("login_automatically")))
             End If
         End If

@@ -53,7 +53,7 @@ Partial Public Class frmManager
     Private Const Db_Cst_TextInsertCountry As String = "INSERT INTO tblListCountry (NameCountry) VALUES ('"
     Private Const Db_Cst_TextUpdateCountry As String = "UPDATE tblListCountry SET NameCountry = '"
     Private Const Db_Cst_TextDeleteCountry As String = "DELETE FROM tblListCountry WHERE IdCountry = "
-    Private Const Db_Cst_TextUpdateCategoryCountry As String = "UPDATE tblListCategory SET TypeList = "
+    Private Const Db_Cst_TextUpdateCategoryCountry As String = "UPDATE CATEGORY SET TypeList = "
 
     Private Const CONTROL_OPERATION_REPORT_OR As String = "Report: "
     Private Const CONTROL_OPERATION_SELECT_OR As String = "Select: "

@@ -55,8 +55,9 @@ Partial Public Class frmManager
         Call Me.Category_Process_Clear()
         Call Me.Category_Data_Open()
         bIsCategoryAvailable = categoryTable.Rows.Count > 0
-        ' The row at PageStart is read only when a row exists; PageStart must also be below the
-        ' row count.
+        ' The row at PageStart is read only when a row exists; a PageStart past the reloaded rows
+        ' falls back to the first row.
+        If Me._state.PageStart >= categoryTable.Rows.Count Then Me._state.PageStart = 0
         If bIsCategoryAvailable = True Then
             Me.SelectText = categoryTable.Rows(Me._state.PageStart)(Me._state.CONST_CAT_FLD_NAME)
             Me.Category_Interface_CmbNameCategory_Fill(categoryTable.Rows(Me._state.PageStart)(Me._state.CONST_CAT_FLD_NAME))
@@ -141,7 +142,7 @@ Initialize:
 
 Process:
         sTSQL = "SELECT * FROM [CATEGORY] " & _
-                "WHERE " & Me._state.CONST_CAT_FLD_NAME & " = " & "'" & Replace(sValue, "'", "''") & "'"
+                "WHERE " & Me._state.CONST_CAT_FLD_NAME & " = " & "'" & Replace(sValue, "'", "''") & "' AND " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.RecordEnd
         Me.Db_Data_Execute("SELECT", sTSQL)
         bIsAvailable = Database.ResultTable.Rows.Count > 0
         If bIsAvailable = False Then

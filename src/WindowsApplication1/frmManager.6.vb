@@ -137,8 +137,9 @@ Partial Public Class frmManager
     End Sub
 
     Private Sub OnSettingPathBrowseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
-        FileDialog.ShowDialog()
-        Setting_Path_Interface_txtPath_Fill(FileDialog.FileName.ToString)
+        If FileDialog.ShowDialog() = DialogResult.OK Then
+            Setting_Path_Interface_txtPath_Fill(FileDialog.FileName.ToString)
+        End If
     End Sub
     Public Sub Setting_Path_Process_Initialize()
         InsertKey = Me.Text
@@ -156,7 +157,7 @@ Partial Public Class frmManager
 
     End Sub
     ''' <summary>
-    ''' Returns Nothing when the query gives no rows or when the first row's PATH is Nothing.
+    ''' Returns Nothing when the query gives no rows or when the first row's PATH is null.
     ''' </summary>
     Public Function Setting_Path_Process_Get() As String
         Dim sValue As String
@@ -166,7 +167,7 @@ Partial Public Class frmManager
         Db_Data_Execute("", commandText)
         bExist = Support.Database.ResultTable.Rows.Count > 0
         If bExist = True Then
-            bHasValue = Not IsNothing(Support.Database.ResultTable.Rows.Item(0).Item("PATH"))
+            bHasValue = Not IsDBNull(Support.Database.ResultTable.Rows.Item(0).Item("PATH"))
             If bHasValue = True Then
                 sValue = CStr(Support.Database.ResultTable.Rows.Item(0).Item("PATH"))
             End If

@@ -12,7 +12,7 @@ Partial Public Class frmManager
     Function KeywordType_Helper_GetKeywordTypeIdFromKeywordType(sKeywordType As String) As Long
         KeywordType_Helper_GetKeywordTypeIdFromKeywordType = -1
 
-        Dim result As Object = Support.AssemblyResolver.ComposeText(3, 4L, 1261709623) & sKeywordType & Support.AssemblyResolver.ComposeText(2, 12L, 1261709683) & CStr(currentId)
+        Dim result As Object = Support.AssemblyResolver.ComposeText(3, 4L, 1261709623) & Replace(sKeywordType, "'", "''") & Support.AssemblyResolver.ComposeText(2, 12L, 1261709683) & CStr(currentId)
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(7, 9L, 1261713296), CStr(result))
 
         If Support.Database.ResultTable.Rows.Count > 0 Then
@@ -23,7 +23,7 @@ Partial Public Class frmManager
 
     Function KeywordType_Helper_IsKeywordTypeAvailable(sKeywordType As String) As Boolean
         KeywordType_Helper_IsKeywordTypeAvailable = False
-        Dim result = Support.AssemblyResolver.ComposeText(6, 9L, 1261709644) & sKeywordType & Support.AssemblyResolver.ComposeText(2, 0L, 1261709683) & CStr(currentId)
+        Dim result = Support.AssemblyResolver.ComposeText(6, 9L, 1261709644) & Replace(sKeywordType, "'", "''") & Support.AssemblyResolver.ComposeText(2, 0L, 1261709683) & CStr(currentId)
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(2, 10L, 1261713301), result)
 
         KeywordType_Helper_IsKeywordTypeAvailable = Support.Database.ResultTable.Rows.Count > 0
@@ -39,7 +39,7 @@ Partial Public Class frmManager
     End Function
 
     Sub KeywordType_Helper_CreateNewKeywordType(sKeywordType As String)
-        Dim result = New String() {Support.AssemblyResolver.ComposeText(7, 10L, 1261709790), CStr(currentId), Support.AssemblyResolver.ComposeText(0, 0L, 1261709410), sKeywordType, Support.AssemblyResolver.ComposeText(3, 15L, 1261709422)}
+        Dim result = New String() {Support.AssemblyResolver.ComposeText(7, 10L, 1261709790), CStr(currentId), Support.AssemblyResolver.ComposeText(0, 0L, 1261709410), Replace(sKeywordType, "'", "''"), Support.AssemblyResolver.ComposeText(3, 15L, 1261709422)}
         Dim thus = String.Concat(result)
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(6, 6L, 1261713332), thus)
     End Sub
@@ -105,7 +105,7 @@ Partial Public Class frmManager
 
         KeywordType_Edit_Process_Update()
         FillKeywordTypeCombo()
-        FillKeywordTypeCombo()
+        OutputInputImport_Process_PopulateOption()
 
 
     End Sub
@@ -124,6 +124,7 @@ Partial Public Class frmManager
             Exit Sub
         End If
 
+        _state.PageEnd = lKeywordTypeId
         KeywordType_Edit_Process_Delete()
         KeywordType_Edit_Process_Clear()
         FillKeywordTypeCombo()
@@ -156,7 +157,7 @@ Partial Public Class frmManager
 
     End Sub
     Sub KeywordType_Edit_Process_Update()
-        Dim sSQL = Support.AssemblyResolver.ComposeText(2, 13L, 1261704967) & KeywordType_Interface_cmbKeywordType_Get() & Support.AssemblyResolver.ComposeText(5, 1L, 1261705069) & CStr(_state.PageEnd)
+        Dim sSQL = Support.AssemblyResolver.ComposeText(2, 13L, 1261704967) & Replace(KeywordType_Interface_cmbKeywordType_Get(), "'", "''") & Support.AssemblyResolver.ComposeText(5, 1L, 1261705069) & CStr(_state.PageEnd)
 
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(5, 14L, 1261713340), sSQL)
     End Sub

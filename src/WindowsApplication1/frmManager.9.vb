@@ -188,7 +188,7 @@ Namespace WindowsApplication1
         Sub Keyword_Edit_Process_DeleteAll()
             Dim s As String
 
-            s = "DELETE FROM ZaltaNo.Script_Definition_Data.Keyword WHERE Plan_Id = " & _state.PageEnd
+            s = "DELETE FROM ZaltaNo.Script_Definition_Data.Keyword WHERE Plan_Id = " & currentId
 
             Db_Data_Execute("Keyword_Edit_Process_DeleteAll", s)
         End Sub

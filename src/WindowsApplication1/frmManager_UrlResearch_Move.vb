@@ -42,7 +42,7 @@ Partial Public Class frmManager
             bChecked = ApplicationHelpers.CompareObjects(Of Object, Object)(My.MyComputer.GetCellValue(Of DataGridViewCell)(Common.GetCellByName(Of String, DataGridViewCellCollection)(Common.GetCells(Of DataGridViewRow)(TextCodec.GetRowAt(Of DataGridViewRowCollection)(My.MyComputer.GetRows(Of DataGridView)(ResultsGrid, 472, ChrW(461)), i, 319, 324), 356, ChrW(293)), AssemblyResolver.ComposeText(8, 12L, 1261705103), 933, ChrW(978)), 217, 207), True, False, ChrW(704), ChrW(734))
             If bChecked Then
                 commandText = CStr(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(AssemblyResolver.ComposeText(4, 11L, 1261701196), Common.LongToString(currentId, ChrW(286), 341), 616, 541), AssemblyResolver.ComposeText(3, 14L, 1261710337), 364, 281), Common.LongToString(_state.Offset, ChrW(25), 82), 358, 275), AssemblyResolver.ComposeText(0, 10L, 1261709410), 33, 84) & _
-                              My.MyComputer.GetRows(Of DataGridView)(ResultsGrid, 691, ChrW(678))(i).Cells(AssemblyResolver.ComposeText(8, 0L, 1261706202)).Value & AssemblyResolver.ComposeText(1, 5L, 1261707615))
+                              QuoteCellText(My.MyComputer.GetRows(Of DataGridView)(ResultsGrid, 691, ChrW(678))(i).Cells(AssemblyResolver.ComposeText(8, 0L, 1261706202)).Value) & AssemblyResolver.ComposeText(1, 5L, 1261707615))
                 Db_Data_Execute(AssemblyResolver.ComposeText(5, 0L, 1261713335), commandText)
             End If
         Next
@@ -53,7 +53,7 @@ Partial Public Class frmManager
 
     Public Sub UrlResearch_ResolveGoogle_Process_Start()
         If TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 688, ChrW(642)) IsNot Nothing Then
-            Dim elementCollection As HtmlElementCollection
+            Dim elementCollection As HtmlElementCollection = TryCast(AssemblyResolver.GetElements(Of String, HtmlDocument)(TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 917, ChrW(935)), AssemblyResolver.ComposeText(8, 8L, 1261701374), 140, ChrW(218)), HtmlElementCollection)
 
             For Each oElement As HtmlElement In elementCollection
                 Dim sAttribute As String = TextCodec.GetElementAttribute(Of HtmlElement, String)(oElement, AssemblyResolver.ComposeText(7, 10L, 1261701692), "C"c, 22)

@@ -7,11 +7,8 @@ End Module
 
 Module modSpecial
     Public Const MANAGER_COUNTRY_SELECT As String = "SELECT COUNT(*) FROM tblListCountry"
-    Public Const MANAGER_COUNTRY_DELETE As String = "SELECT"
-    Public Const MANAGER_UPDATE_CATEGORY As String = "SELECT COUNT(*) FROM tblListCategory WHERE TypeList = "
-    Public Const MANAGER_CATEGORY_SELECT As String = "SELECT"
-    Public Const MANAGER_KEYWORD_DELETE As String = "SELECT Plan_Id, Map_Object_Id, COUNT(*) FROM ZaltaNo.Script_Definition_Data.Keyword"
-    Public Const MANAGER_KEYWORD_SELECT As String = "SELECT"
+    Public Const MANAGER_CATEGORY_SELECT As String = "SELECT COUNT(*) FROM CATEGORY WHERE TypeList = "
+    Public Const MANAGER_KEYWORD_SELECT As String = "SELECT Plan_Id, Map_Object_Id, COUNT(*) FROM ZaltaNo.Script_Definition_Data.Keyword"
 End Module
 
 Module DataAccessLayer
