@@ -1,24 +1,24 @@
 Namespace My
     Partial Friend Class MyComputer
 
-        Friend Shared Function GetItem(Of T0)(v As T0, w As Integer, x As Char, y As Integer) As DataRow
-            Return DirectCast(CObj(v), DataRowCollection)(w)
+        Friend Shared Function GetItem(Of T0)(rows As T0, index As Integer, key1 As Char, key2 As Integer) As DataRow
+            Return DirectCast(CObj(rows), DataRowCollection)(index)
         End Function
 
-        Friend Shared Function GetRows(Of T0 As DataGridView)(v As T0, w As Integer, x As Char) As DataGridViewRowCollection
-            Return v.Rows
+        Friend Shared Function GetRows(Of T0 As DataGridView)(grid As T0, key1 As Integer, key2 As Char) As DataGridViewRowCollection
+            Return grid.Rows
         End Function
 
-        Friend Shared Function GetCellValue(Of T0 As DataGridViewCell)(v As T0, w As Integer, x As Integer) As Object
-            Return v.Value
+        Friend Shared Function GetCellValue(Of T0 As DataGridViewCell)(cell As T0, key1 As Integer, key2 As Integer) As Object
+            Return cell.Value
         End Function
 
-        Friend Shared Function GetUrl(Of T0 As WebBrowser)(v As T0, w As Integer, x As Integer) As Uri
-            Return v.Url
+        Friend Shared Function GetUrl(Of T0 As WebBrowser)(browser As T0, key1 As Integer, key2 As Integer) As Uri
+            Return browser.Url
         End Function
 
-        Friend Shared Function ShowMessageBox(Of T0, T1)(v As T0, w As MsgBoxStyle, x As T1, y As Char, z As Integer) As MsgBoxResult
-            Return MsgBox(v, w, x)
+        Friend Shared Function ShowMessageBox(Of T0, T1)(prompt As T0, buttons As MsgBoxStyle, title As T1, key1 As Char, key2 As Integer) As MsgBoxResult
+            Return MsgBox(prompt, buttons, title)
         End Function
 
     End Class

@@ -15,28 +15,28 @@ Module TextCodec
         Return StrReverse(text)
     End Function
 
-    Friend Function GetHtmlDocument(Of T0 As WebBrowser)(v As T0, w As Integer, x As Char) As HtmlDocument
-        Return v.Document
+    Friend Function GetHtmlDocument(Of T0 As WebBrowser)(browser As T0, key1 As Integer, key2 As Char) As HtmlDocument
+        Return browser.Document
     End Function
 
-    Friend Function GetElementAttribute(Of T0, T1 As Class)(v As T0, w As T1, x As Char, y As Integer) As String
-        Return DirectCast(CObj(v), HtmlElement).GetAttribute(DirectCast(CObj(w), String))
+    Friend Function GetElementAttribute(Of T0, T1 As Class)(element As T0, attributeName As T1, key1 As Char, key2 As Integer) As String
+        Return DirectCast(CObj(element), HtmlElement).GetAttribute(DirectCast(CObj(attributeName), String))
     End Function
 
-    Friend Function ConcatStrings(Of T0 As Class, T1 As Class)(v As T0, w As T1, x As Integer, y As Integer) As String
-        Return DirectCast(CObj(v), String) & DirectCast(CObj(w), String)
+    Friend Function ConcatStrings(Of T0 As Class, T1 As Class)(left As T0, right As T1, key1 As Integer, key2 As Integer) As String
+        Return DirectCast(CObj(left), String) & DirectCast(CObj(right), String)
     End Function
 
-    Friend Function GetItemCount(Of T0)(v As T0, w As Integer, x As Integer) As Integer
-        Return DirectCast(CObj(v), HtmlElementCollection).Count
+    Friend Function GetItemCount(Of T0)(elements As T0, key1 As Integer, key2 As Integer) As Integer
+        Return DirectCast(CObj(elements), HtmlElementCollection).Count
     End Function
 
-    Friend Function GetRowCount(Of T0 As DataGridViewRowCollection)(v As T0, w As Integer, x As Integer) As Integer
-        Return v.Count
+    Friend Function GetRowCount(Of T0 As DataGridViewRowCollection)(rows As T0, key1 As Integer, key2 As Integer) As Integer
+        Return rows.Count
     End Function
 
-    Friend Function GetRowAt(Of T0 As DataGridViewRowCollection)(v As T0, w As Integer, x As Integer, y As Integer) As DataGridViewRow
-        Return v(w)
+    Friend Function GetRowAt(Of T0 As DataGridViewRowCollection)(rows As T0, index As Integer, key1 As Integer, key2 As Integer) As DataGridViewRow
+        Return rows(index)
     End Function
 
     ''' <summary>
