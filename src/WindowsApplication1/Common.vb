@@ -57,50 +57,50 @@ Public Class Common
         Return sRet
     End Function
 
-    Public Shared Function CompareStrings(ByVal v As String, ByVal w As String, ByVal x As Boolean, ByVal y As Integer, ByVal z As Integer) As Integer
-        ' 0 when equal; x turns on case-insensitive comparison.
-        Return String.Compare(v, w, x)
+    Public Shared Function CompareStrings(ByVal left As String, ByVal right As String, ByVal ignoreCase As Boolean, ByVal key1 As Integer, ByVal key2 As Integer) As Integer
+        ' 0 when equal.
+        Return String.Compare(left, right, ignoreCase)
     End Function
 
-    Public Shared Sub NavigateTo(Of T0 As WebBrowser, T1 As Class)(ByVal v As T0, ByVal w As T1, ByVal x As Integer, ByVal y As Integer)
-        v.Navigate(DirectCast(CObj(w), String))
+    Public Shared Sub NavigateTo(Of T0 As WebBrowser, T1 As Class)(ByVal browser As T0, ByVal address As T1, ByVal key1 As Integer, ByVal key2 As Integer)
+        browser.Navigate(DirectCast(CObj(address), String))
     End Sub
 
-    Public Shared Function ReplaceText(Of T0 As Class, T1 As Class, T2 As Class)(ByVal v As T0, ByVal w As T1, ByVal x As T2, ByVal y As Integer, ByVal z As Integer) As String
-        ' In v, every x is replaced with w.
-        Return Replace(DirectCast(CObj(v), String), DirectCast(CObj(x), String), DirectCast(CObj(w), String))
+    Public Shared Function ReplaceText(Of T0 As Class, T1 As Class, T2 As Class)(ByVal text As T0, ByVal replacement As T1, ByVal find As T2, ByVal key1 As Integer, ByVal key2 As Integer) As String
+        ' In text, every find is replaced with replacement.
+        Return Replace(DirectCast(CObj(text), String), DirectCast(CObj(find), String), DirectCast(CObj(replacement), String))
     End Function
 
-    Public Shared Function LongToString(ByVal v As Long, ByVal w As Char, ByVal x As Integer) As String
-        Return CStr(v)
+    Public Shared Function LongToString(ByVal value As Long, ByVal key1 As Char, ByVal key2 As Integer) As String
+        Return CStr(value)
     End Function
 
-    Public Shared Function UriToString(Of T0 As Uri)(ByVal v As T0, ByVal w As Integer, ByVal x As Char) As String
-        Return v.ToString()
+    Public Shared Function UriToString(Of T0 As Uri)(ByVal uri As T0, ByVal key1 As Integer, ByVal key2 As Char) As String
+        Return uri.ToString()
     End Function
 
-    Public Shared Function StartProcess(Of T0 As Class)(ByVal v As T0, ByVal w As Integer, ByVal x As Integer) As Process
-        Return Process.Start(DirectCast(CObj(v), String))
+    Public Shared Function StartProcess(Of T0 As Class)(ByVal fileName As T0, ByVal key1 As Integer, ByVal key2 As Integer) As Process
+        Return Process.Start(DirectCast(CObj(fileName), String))
     End Function
 
-    Public Shared Function GetStringLength(Of T0 As Class)(ByVal v As T0, ByVal w As Char, ByVal x As Char) As Integer
-        Return DirectCast(CObj(v), String).Length
+    Public Shared Function GetStringLength(Of T0 As Class)(ByVal text As T0, ByVal key1 As Char, ByVal key2 As Char) As Integer
+        Return DirectCast(CObj(text), String).Length
     End Function
 
-    Public Shared Function GetLinks(Of T0)(ByVal v As T0, ByVal w As Char, ByVal x As Char) As HtmlElementCollection
-        Return DirectCast(CObj(v), HtmlDocument).Links
+    Public Shared Function GetLinks(Of T0)(ByVal document As T0, ByVal key1 As Char, ByVal key2 As Char) As HtmlElementCollection
+        Return DirectCast(CObj(document), HtmlDocument).Links
     End Function
 
-    Public Shared Function GetRows(Of T0 As DataTable)(ByVal v As T0, ByVal w As Char, ByVal x As Integer) As DataRowCollection
-        Return v.Rows
+    Public Shared Function GetRows(Of T0 As DataTable)(ByVal table As T0, ByVal key1 As Char, ByVal key2 As Integer) As DataRowCollection
+        Return table.Rows
     End Function
 
-    Public Shared Function GetCells(Of T0 As DataGridViewRow)(ByVal v As T0, ByVal w As Integer, ByVal x As Char) As DataGridViewCellCollection
-        Return v.Cells
+    Public Shared Function GetCells(Of T0 As DataGridViewRow)(ByVal row As T0, ByVal key1 As Integer, ByVal key2 As Char) As DataGridViewCellCollection
+        Return row.Cells
     End Function
 
-    Public Shared Function GetCellByName(Of T0 As Class, T1 As DataGridViewCellCollection)(ByVal v As T1, ByVal w As T0, ByVal x As Integer, ByVal y As Char) As DataGridViewCell
-        Return v(DirectCast(CObj(w), String))
+    Public Shared Function GetCellByName(Of T0 As Class, T1 As DataGridViewCellCollection)(ByVal cells As T1, ByVal columnName As T0, ByVal key1 As Integer, ByVal key2 As Char) As DataGridViewCell
+        Return cells(DirectCast(CObj(columnName), String))
     End Function
 
 End Class
