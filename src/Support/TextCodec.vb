@@ -43,23 +43,23 @@ Module TextCodec
     ''' The manager window's working values: tables, adapters, ids and positions (-1 where none).
     ''' </summary>
     Friend NotInheritable Class FormState
-        Friend CacheTable, CacheTableCopy, ResultTable As DataTable
-        Friend LoadedTable As New DataTable
+        Friend UrlTable, AlexaUrlTable, KeywordTable As DataTable
+        Friend ReportDetailTable As New DataTable
         Friend Adapter As New SqliteDataAdapter
         Friend UrlAdapter As New SqliteDataAdapter
         Friend SearchCommand As New SqliteCommand
-        Friend PageStart, PageEnd, PageCount, PageSize, RecordStart, RecordEnd, RecordCount, Offset, Depth, TotalRows As Long
-        Friend RowCap, RowBase, CacheHits, CacheMisses, CacheSize, CacheExpiry, CacheLevel As Long
-        Friend ResultOffset, ResultLimit, ResultTotal, ResultCount As Long
-        Friend UpdateEnd, UpdateTotal, ColumnWidth, KeywordIndex, UrlIndex As Long
-        Friend CurrentIndex, RowExtra, CacheStamp, CacheFlags As Integer
-        Friend CurrentUrl, ConnectionString, CacheName, CacheOwner, CacheSource, CacheKey As String
+        Friend CategoryRow, KeywordTypeId, UrlTypeId, PageSize, BookmarkCountryId, CountryId, CountryRow, TargetUrlTypeId, TargetKeywordTypeId, KeywordId As Long
+        Friend ScrapePage, ScrapeEndPage, SearchKeywordIndex, SearchEngineIndex, SearchPageIndex, AlexaRowIndex, SearchEngineCount As Long
+        Friend ReportValueColumn, ReportNoteColumn, ReportIndexColumn, ReportFirstLine As Long
+        Friend UpdateEnd, UpdateTotal, YahooLinkIndex, KeywordIndex, UrlIndex As Long
+        Friend SavedViewMode, ViewRowIndex, ScrollRowIndex, ResearchDoneFlag As Integer
+        Friend Language, BookmarkCategoryName, SearchEngineUrl, ResearchCommand, KeywordSource, TargetUrlTypeName As String
         ' The CATEGORY table's columns: name, id, and the country it belongs to.
         Friend CONST_CAT_FLD_NAME As String = "NameCategory"
         Friend CONST_CAT_FLD_ID As String = "IdCategory"
         Friend CONST_CAT_FLD_SOFTWARE As String = "TypeList"
-        Friend TagNames(), TagValues(), TagLabels(), TagHints(), CacheTags(), LoadedKeys(), ColumnNames(), ColumnTypes() As String
-        Friend IsDirty, IsLoaded As Boolean
+        Friend PendingResearchUrls(), InputItems(), CleanInputItems(), UniqueNewItems(), CacheTags(), ExcludeWords(), ResolvedGoogleUrls(), YahooResultLinks() As String
+        Friend IsKeywordFilterOn, IsLoaded As Boolean
     End Class
 
 End Module

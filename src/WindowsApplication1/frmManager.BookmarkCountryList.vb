@@ -23,31 +23,31 @@ Partial Public Class frmManager
 #Region "Initialize"
     Public Sub Bookmark_Process_Initialize()
         Bookmark_Process_Fill()
-        ' Fill must run first because it loads CurrentIndex, RecordStart and CurrentRowCount. The
+        ' Fill must run first because it loads CurrentIndex, BookmarkCountryId and CurrentRowCount. The
         ' saved selection is restored only when the switch reads 1.
         If Me.CurrentIndex = 1 Then
-            If Me._state.RecordStart > -1 Then
-                Me._state.RecordEnd = Me._state.RecordStart
-                Me.CurrentCommandText = Country_Helper_GetCountryNameFromId(Me._state.RecordStart)
-                ' GoToCountry sets RecordCount before Country_Process_Fill reads the row at that
+            If Me._state.BookmarkCountryId > -1 Then
+                Me._state.CountryId = Me._state.BookmarkCountryId
+                Me.CurrentCommandText = Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId)
+                ' GoToCountry sets CountryRow before Country_Process_Fill reads the row at that
                 ' index.
-                Country_Process_GoToCountry(Country_Helper_GetCountryNameFromId(Me._state.RecordStart))
+                Country_Process_GoToCountry(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId))
                 Call Country_Process_Fill()
             Else
-                Me._state.RecordCount = 0
+                Me._state.CountryRow = 0
             End If
 
             If Me.CurrentRowCount > -1 Then
-                Me._state.ConnectionString = Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount)
-                Me._state.RecordEnd = Me._state.RecordStart
+                Me._state.BookmarkCategoryName = Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount)
+                Me._state.CountryId = Me._state.BookmarkCountryId
                 Category_Process_GoToCategory(Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount))
                 Category_Process_Fill()
             Else
-                Me._state.PageStart = 0
+                Me._state.CategoryRow = 0
             End If
         End If
 
-        If Me._state.CurrentIndex = 1 Then
+        If Me._state.SavedViewMode = 1 Then
             UrlResearch_Resize_Process_ViewMode()
         End If
 
@@ -76,11 +76,11 @@ Partial Public Class frmManager
         Db_Data_Execute(AssemblyResolver.ComposeText(6, 0L, 1261713297), Me.commandText)
         If Database.ResultTable.Rows.Count > 0 Then
             If Not IsDBNull(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(8, 9L, 1261715159))) Then
-                Me._state.RecordStart = CLng(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(7, 10L, 1261715160)))
+                Me._state.BookmarkCountryId = CLng(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(7, 10L, 1261715160)))
             Else
                 ' -1 marks "no saved country", which the check in Bookmark_Process_Initialize
                 ' relies on.
-                Me._state.RecordStart = -1
+                Me._state.BookmarkCountryId = -1
             End If
         End If
 
@@ -96,17 +96,17 @@ Partial Public Class frmManager
             End If
         End If
 
-        Bookmark_Interface_lblCurrentCategory_Fill(Country_Helper_GetCountryNameFromId(Me._state.RecordStart) & AssemblyResolver.ComposeText(8, 14L, 1261708779) & Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount))
+        Bookmark_Interface_lblCurrentCategory_Fill(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId) & AssemblyResolver.ComposeText(8, 14L, 1261708779) & Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount))
 
         Me.commandText = AssemblyResolver.ComposeText(8, 14L, 1261708773)
         Db_Data_Execute(AssemblyResolver.ComposeText(4, 4L, 1261713299), Me.commandText)
         If Database.ResultTable.Rows.Count > 0 Then
-            Me._state.CurrentIndex = CInt(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(8, 8L, 1261715159)))
+            Me._state.SavedViewMode = CInt(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(8, 8L, 1261715159)))
         End If
 
-        Country_Interface_CmbCountry_Fill(Country_Helper_GetCountryNameFromId(Me._state.RecordStart))
+        Country_Interface_CmbCountry_Fill(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId))
         ' This yields -1 if CurrentCommandText names no known country.
-        Me._state.RecordEnd = Country_Helper_GetCountryId(Me.CurrentCommandText)
+        Me._state.CountryId = Country_Helper_GetCountryId(Me.CurrentCommandText)
 
         Country_Process_Fill()
 
@@ -144,7 +144,7 @@ Partial Public Class frmManager
         Dim sSQL As String
 
         ' Both ids are written as plain text from CStr, so -1 is stored as "-1".
-        sSQL = AssemblyResolver.ComposeText(8, 3L, 1261708338) & CStr(Me._state.RecordEnd) & AssemblyResolver.ComposeText(6, 12L, 1261708420)
+        sSQL = AssemblyResolver.ComposeText(8, 3L, 1261708338) & CStr(Me._state.CountryId) & AssemblyResolver.ComposeText(6, 12L, 1261708420)
         Db_Data_Execute(AssemblyResolver.ComposeText(7, 6L, 1261713342), sSQL)
         sSQL = AssemblyResolver.ComposeText(0, 6L, 1261708346) & CStr(Me.currentId) & AssemblyResolver.ComposeText(7, 14L, 1261708539)
         Db_Data_Execute(AssemblyResolver.ComposeText(3, 3L, 1261713338), sSQL)
@@ -183,10 +183,10 @@ Partial Public Class frmManager
 #Region "Process"
 
     Private Sub CountryComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CategoryComboBox.SelectedIndexChanged
-        ' The row index is moved before Country_Process_Fill. DoFill then overwrites RecordEnd
+        ' The row index is moved before Country_Process_Fill. DoFill then overwrites CountryId
         ' from that row whenever the table has rows.
         Call Me.Country_Process_GoToCountry(Me.Country_Interface_CmbCountry_Get)
-        Me._state.RecordEnd = Country_Helper_GetCountryId(Me.Country_Interface_CmbCountry_Get)
+        Me._state.CountryId = Country_Helper_GetCountryId(Me.Country_Interface_CmbCountry_Get)
 
         Call Country_Process_Fill()
     End Sub
@@ -194,7 +194,7 @@ Partial Public Class frmManager
     Public Sub Country_Process_Initialize()
 
         ' -1 stays only if the country table is empty, since DoFill overwrites it otherwise.
-        Me._state.RecordEnd = -1
+        Me._state.CountryId = -1
         Country_Process_Fill()
         Country_Process_FillOpt()
         Call Category_Process_Fill()
@@ -205,7 +205,7 @@ Partial Public Class frmManager
 
     Public Sub Country_Process_Fill()
         ' Changing country restarts paging at the first page.
-        Me._state.PageStart = 0
+        Me._state.CategoryRow = 0
 
         Country_Process_DoFill()
         Call Category_Process_Fill()
@@ -213,12 +213,12 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub Country_Process_DoFill()
-        ' An empty country table leaves RecordEnd and the combo box exactly as they were.
+        ' An empty country table leaves CountryId and the combo box exactly as they were.
         If Me.countryTable.Rows.Count > 0 Then
-            ' RecordCount is used as a row index here, so it must stay within 0 to Rows.Count - 1.
+            ' CountryRow is used as a row index here, so it must stay within 0 to Rows.Count - 1.
             ' Country_Process_GoToCountry keeps it there by falling back to 0.
-            Me._state.RecordEnd = CLng(Me.countryTable.Rows(CInt(Me._state.RecordCount))(AssemblyResolver.ComposeText(6, 8L, 1261708086)))
-            Country_Interface_CmbCountry_Fill(CStr(Me.countryTable.Rows(CInt(Me._state.RecordCount))(AssemblyResolver.ComposeText(8, 9L, 1261708043))))
+            Me._state.CountryId = CLng(Me.countryTable.Rows(CInt(Me._state.CountryRow))(AssemblyResolver.ComposeText(6, 8L, 1261708086)))
+            Country_Interface_CmbCountry_Fill(CStr(Me.countryTable.Rows(CInt(Me._state.CountryRow))(AssemblyResolver.ComposeText(8, 9L, 1261708043))))
         End If
     End Sub
     Public Sub Country_Process_FillOpt()
@@ -243,16 +243,16 @@ Partial Public Class frmManager
         Dim j As Integer
 
         ' The first matching row wins when names repeat.
-        Me._state.RecordCount = 0
+        Me._state.CountryRow = 0
         For j = 0 To Me.countryTable.Rows.Count - 1
             If Me.countryTable.Rows(CInt(j)).Item(AssemblyResolver.ComposeText(5, 15L, 1261708038)) = sCountry Then
-                Me._state.RecordCount = j
+                Me._state.CountryRow = j
                 Exit Sub
             End If
         Next
 
         ' An unknown name selects the first row rather than leaving a stale index.
-        Me._state.RecordCount = 0
+        Me._state.CountryRow = 0
 
     End Sub
     Public Function Country_Helper_GetCountryId(ByVal sCountry As String) As Long

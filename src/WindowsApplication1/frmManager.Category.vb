@@ -18,9 +18,9 @@ Partial Public Class frmManager
 
         Me.Category_Interface_CmbNameCategory_Clear()
 
-        ' RecordEnd is used here as the software id, so only categories of the applied software
+        ' CountryId is used here as the software id, so only categories of the applied software
         ' are listed.
-        sTSQL = "SELECT * FROM [CATEGORY] WHERE " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.RecordEnd
+        sTSQL = "SELECT * FROM [CATEGORY] WHERE " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.CountryId
         Me.Db_Data_Execute("SELECT", sTSQL)
 
         iIndex = 0
@@ -55,13 +55,13 @@ Partial Public Class frmManager
         Call Me.Category_Process_Clear()
         Call Me.Category_Data_Open()
         bIsCategoryAvailable = categoryTable.Rows.Count > 0
-        ' The row at PageStart is read only when a row exists; a PageStart past the reloaded rows
-        ' falls back to the first row.
-        If Me._state.PageStart >= categoryTable.Rows.Count Then Me._state.PageStart = 0
+        ' The row at CategoryRow is read only when a row exists; a CategoryRow past the reloaded
+        ' rows falls back to the first row.
+        If Me._state.CategoryRow >= categoryTable.Rows.Count Then Me._state.CategoryRow = 0
         If bIsCategoryAvailable = True Then
-            Me.SelectText = categoryTable.Rows(Me._state.PageStart)(Me._state.CONST_CAT_FLD_NAME)
-            Me.Category_Interface_CmbNameCategory_Fill(categoryTable.Rows(Me._state.PageStart)(Me._state.CONST_CAT_FLD_NAME))
-            Me.currentId = categoryTable.Rows(Me._state.PageStart)(Me._state.CONST_CAT_FLD_ID)
+            Me.SelectText = categoryTable.Rows(Me._state.CategoryRow)(Me._state.CONST_CAT_FLD_NAME)
+            Me.Category_Interface_CmbNameCategory_Fill(categoryTable.Rows(Me._state.CategoryRow)(Me._state.CONST_CAT_FLD_NAME))
+            Me.currentId = categoryTable.Rows(Me._state.CategoryRow)(Me._state.CONST_CAT_FLD_ID)
         End If
 
     End Sub
@@ -77,13 +77,13 @@ Partial Public Class frmManager
         Dim iCount As Integer
         Dim bIsActive As Boolean
 
-        Me._state.PageStart = 0
+        Me._state.CategoryRow = 0
 
         iIndex = 0
         iCount = categoryTable.Rows.Count - 1
 
         While (iIndex <= iCount)
-            ' The match is exact; when no row matches, PageStart falls back to the first row.
+            ' The match is exact; when no row matches, CategoryRow falls back to the first row.
             bIsActive = categoryTable.Rows(iIndex)(Me._state.CONST_CAT_FLD_NAME) = sCategory
             If bIsActive = True Then
                 Exit While
@@ -92,9 +92,9 @@ Partial Public Class frmManager
         End While
 
         If iIndex > iCount Then
-            Me._state.PageStart = 0
+            Me._state.CategoryRow = 0
         Else
-            Me._state.PageStart = CLng(iIndex)
+            Me._state.CategoryRow = CLng(iIndex)
         End If
 
     End Sub
@@ -107,9 +107,9 @@ Partial Public Class frmManager
 
         bIsValid = True
 
-        ' A RecordEnd of -1 means no software is applied; Exit Function then returns the default
+        ' A CountryId of -1 means no software is applied; Exit Function then returns the default
         ' False.
-        If Me._state.RecordEnd = -1 Then
+        If Me._state.CountryId = -1 Then
             MsgBox("No software is applied" & _
                    vbCr & "Please apply a software first" _
                    )
@@ -142,7 +142,7 @@ Initialize:
 
 Process:
         sTSQL = "SELECT * FROM [CATEGORY] " & _
-                "WHERE " & Me._state.CONST_CAT_FLD_NAME & " = " & "'" & Replace(sValue, "'", "''") & "' AND " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.RecordEnd
+                "WHERE " & Me._state.CONST_CAT_FLD_NAME & " = " & "'" & Replace(sValue, "'", "''") & "' AND " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.CountryId
         Me.Db_Data_Execute("SELECT", sTSQL)
         bIsAvailable = Database.ResultTable.Rows.Count > 0
         If bIsAvailable = False Then
@@ -192,7 +192,7 @@ Initialize:
 
 Process:
         sTSQL = "SELECT * FROM [CATEGORY] " & _
-                "WHERE " & _state.CONST_CAT_FLD_NAME & " = " & "'" & Replace(sNameCategory, "'", "''") & "' AND " & _state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.RecordEnd
+                "WHERE " & _state.CONST_CAT_FLD_NAME & " = " & "'" & Replace(sNameCategory, "'", "''") & "' AND " & _state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.CountryId
         Me.Db_Data_Execute("SELECT", sTSQL)
         bIsAvailable = Database.ResultTable.Rows.Count > 0
         If bIsAvailable = False Then
@@ -271,7 +271,7 @@ Final:
 
         ' The query text is kept so Category_Data_Requery can run it again; Open must run before
         ' Requery.
-        InsertText = "SELECT * FROM [CATEGORY] WHERE " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.RecordEnd
+        InsertText = "SELECT * FROM [CATEGORY] WHERE " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.CountryId
 
         With Me
 
@@ -300,7 +300,7 @@ Final:
         With Me
 
             ' The reloaded table may hold fewer rows, so the position goes back to the first row.
-            ._state.PageStart = 0
+            ._state.CategoryRow = 0
 
             categoryTable.Clear()
 
@@ -332,15 +332,15 @@ Final:
 
             ' The position wraps. With 3 rows, 0 goes to 1, then to 2, then back to 0. An empty
             ' table leaves it at 0.
-            bIsValid = ._state.PageStart < (categoryTable.Rows.Count - 1)
+            bIsValid = ._state.CategoryRow < (categoryTable.Rows.Count - 1)
 
             If bIsValid = True Then
 
-                ._state.PageStart = ._state.PageStart + 1
+                ._state.CategoryRow = ._state.CategoryRow + 1
 
             Else
 
-                ._state.PageStart = 0
+                ._state.CategoryRow = 0
 
             End If
 
@@ -353,17 +353,17 @@ Final:
 
         With Me
 
-            bIsValid = ._state.PageStart = 0
+            bIsValid = ._state.CategoryRow = 0
 
             ' The position wraps from the first row to the last. On an empty table it becomes -1,
             ' and no row may be read at that position.
             If bIsValid = True Then
 
-                ._state.PageStart = categoryTable.Rows.Count - 1
+                ._state.CategoryRow = categoryTable.Rows.Count - 1
 
             Else
 
-                ._state.PageStart = ._state.PageStart - 1
+                ._state.CategoryRow = ._state.CategoryRow - 1
 
             End If
 
@@ -371,8 +371,8 @@ Final:
 
     End Sub
     Sub Category_Data_GetCurrentId()
-        ' PageStart must point to an existing row.
-        Me.currentId = categoryTable.Rows(_state.PageStart)(_state.CONST_CAT_FLD_ID)
+        ' CategoryRow must point to an existing row.
+        Me.currentId = categoryTable.Rows(_state.CategoryRow)(_state.CONST_CAT_FLD_ID)
 
     End Sub
     Sub Category_Data_GetRecordCount()

@@ -78,9 +78,9 @@ Partial Public Class frmManager
         bDataAvailable = categoryTable.Rows.Count > 0
 
         If bDataAvailable Then
-            ' PageStart counts from zero, so PageStart 0 with InsertCount 12 shows the prefix
+            ' CategoryRow counts from zero, so CategoryRow 0 with InsertCount 12 shows the prefix
             ' followed by "1/12".
-            GetDetailLabel3().Text = AssemblyResolver.ComposeText(6, 9L, 1261710997) & CStr(_state.PageStart + 1) & "/" & CStr(InsertCount)
+            GetDetailLabel3().Text = AssemblyResolver.ComposeText(6, 9L, 1261710997) & CStr(_state.CategoryRow + 1) & "/" & CStr(InsertCount)
         Else
             GetDetailLabel3().Text = "0/0"
         End If
@@ -247,9 +247,9 @@ Partial Public Class frmManager
         ' stored as an empty string.
         command.Parameters.AddWithValue("NameCategory", If(sCategory, ""))
 
-        ' RecordEnd is written into the SQL as a number. For example, 7 gives "values (?,7)".
+        ' CountryId is written into the SQL as a number. For example, 7 gives "values (?,7)".
         sSql = String.Concat(New String() {"insert into tblListCategory (NameCategory,TypeList) values (", _
-                                     "?", ",", CStr(_state.RecordEnd), ")"})
+                                     "?", ",", CStr(_state.CountryId), ")"})
 
         Db_Data_Execute("Category", sSql)
 

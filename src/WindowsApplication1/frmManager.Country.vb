@@ -170,9 +170,9 @@ Namespace WindowsApplication1
             Country_Edit_Process_Add()
             Country_Process_FillOpt()
             Country_Data_Open()
-            ' RecordEnd must be set after the insert and reload, because Update, Delete and
+            ' CountryId must be set after the insert and reload, because Update, Delete and
             ' MoveCategory address the row through it.
-            _state.RecordEnd = Country_Helper_GetCountryId(Country_Interface_CmbCountry_Get())
+            _state.CountryId = Country_Helper_GetCountryId(Country_Interface_CmbCountry_Get())
             Country_Process_GoToCountry(Country_Interface_CmbCountry_Get())
             Country_Process_Fill()
             Url_Process_FillNote()
@@ -182,7 +182,7 @@ Namespace WindowsApplication1
         '#############################################################################
         Public Sub Country_Edit_Event_Update()
             ' This checks only that the new name is not taken; the row that gets renamed is
-            ' _state.RecordEnd, not the row with the typed name.
+            ' _state.CountryId, not the row with the typed name.
             If Country_Helper_IsCountryAvailable() Then
                 MsgBox("The country already exists.")
                 Exit Sub
@@ -200,7 +200,7 @@ Namespace WindowsApplication1
         '#############################################################################
         Public Sub Country_Edit_Event_Delete()
             ' Existence is checked by the typed name, but the delete removes the row whose id is
-            ' _state.RecordEnd.
+            ' _state.CountryId.
             If Country_Helper_IsCountryAvailable() Then
             Else
                 MsgBox("The country does not exist.")
@@ -266,7 +266,7 @@ Namespace WindowsApplication1
             Dim sSql As String
             ' Only a closing quote follows the name, so the constant must supply the opening
             ' quote.
-            sSql = Db_Cst_TextUpdateCountry & Replace(Country_Interface_CmbCountry_Get(), "'", "''") & "' WHERE " & Db_Field_Country_Id & " = " & _state.RecordEnd
+            sSql = Db_Cst_TextUpdateCountry & Replace(Country_Interface_CmbCountry_Get(), "'", "''") & "' WHERE " & Db_Field_Country_Id & " = " & _state.CountryId
             Db_Data_Execute(Db_Table_Country, sSql)
         End Sub
 
@@ -276,7 +276,7 @@ Namespace WindowsApplication1
         Public Sub Country_Edit_Process_Delete()
             ' The id is appended as a bare number, so the constant must end with the comparison
             ' that the id completes.
-            commandText = Db_Cst_TextDeleteCountry & _state.RecordEnd
+            commandText = Db_Cst_TextDeleteCountry & _state.CountryId
             Db_Data_Execute(Db_Table_Country, commandText)
         End Sub
         '###############################################################
@@ -286,9 +286,9 @@ Namespace WindowsApplication1
             Dim iOldCountryId As Long
             Dim sSql As String
             ' The id looked up from the name in the combo box becomes the new value; categories
-            ' whose country id equals _state.RecordEnd are the ones reassigned.
+            ' whose country id equals _state.CountryId are the ones reassigned.
             iOldCountryId = Country_Helper_GetCountryId(Country_Interface_CmbCountry_Get())
-            sSql = Db_Cst_TextUpdateCategoryCountry & iOldCountryId & " WHERE " & Db_Field_Category_Country_Id & " = " & _state.RecordEnd
+            sSql = Db_Cst_TextUpdateCategoryCountry & iOldCountryId & " WHERE " & Db_Field_Category_Country_Id & " = " & _state.CountryId
             Db_Data_Execute(Db_Table_Country, sSql)
         End Sub
 

@@ -40,20 +40,20 @@ Partial Class frmManager
     Public Sub New()
         InitializeComponent()
         _state = New Global.Support.TextCodec.FormState
-        _state.PageEnd = -1
-        _state.PageCount = -1
-        _state.RecordStart = -1
-        _state.RecordEnd = -1
-        _state.CacheHits = -1
-        _state.CacheMisses = -1
-        _state.CacheSize = -1
-        _state.CacheExpiry = -1
-        _state.ResultOffset = -1
-        _state.ResultLimit = -1
-        _state.ResultTotal = -1
-        _state.ResultCount = -1
-        _state.CacheTable = New DataTable
-        _state.ResultTable = New DataTable
+        _state.KeywordTypeId = -1
+        _state.UrlTypeId = -1
+        _state.BookmarkCountryId = -1
+        _state.CountryId = -1
+        _state.SearchKeywordIndex = -1
+        _state.SearchEngineIndex = -1
+        _state.SearchPageIndex = -1
+        _state.AlexaRowIndex = -1
+        _state.ReportValueColumn = -1
+        _state.ReportNoteColumn = -1
+        _state.ReportIndexColumn = -1
+        _state.ReportFirstLine = -1
+        _state.UrlTable = New DataTable
+        _state.KeywordTable = New DataTable
         _state.CacheTags = New String(2) {}
         command = New Mono.Data.Sqlite.SqliteCommand
         command.Connection = Global.Support.Database.Connection

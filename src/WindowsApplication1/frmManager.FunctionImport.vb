@@ -46,7 +46,7 @@ Partial Public Class frmManager
 	''' </summary>
 	''' <remarks></remarks>
 	Public Sub Keyword_Interface_dgKeyword_Initialize()
-		GetGridView().DataSource = _state.ResultTable
+		GetGridView().DataSource = _state.KeywordTable
 	End Sub
 	''' <summary>
 	''' Show the Keyword grid
@@ -85,9 +85,9 @@ Partial Public Class frmManager
 	''' </summary>
 	''' <remarks></remarks>
 	Public Sub Common_Move_Process_Prepare()
-		' An Offset of -1 marks a keyword not found in the databases; the sub then leaves after
-		' the message with no other effect.
-		If (_state.Offset = -1) Then
+		' A TargetUrlTypeId of -1 marks a keyword not found in the databases; the sub then leaves
+		' after the message with no other effect.
+		If (_state.TargetUrlTypeId = -1) Then
 			MsgBox("The selected Keyword has not been identified as registered in the Databases.  Please Insert it Into the" & _
 			 " Keyword Table Of The Databases Before Inserting it On a Collection or on a Category", _
 			 MsgBoxStyle.OkOnly, Nothing)

@@ -16,7 +16,7 @@ Partial Public Class frmManager
         Keyword_Data_Open()
         ' The grid is bound after the data loads so its columns exist before the block below
         ' indexes them.
-        GetGridView().DataSource = _state.ResultTable
+        GetGridView().DataSource = _state.KeywordTable
         ' -
         With GetGridView()
             ' - Hidden Columns
@@ -50,7 +50,7 @@ Partial Public Class frmManager
     ''' Resetting takes effect on the next Keyword_Data_Open, which writes this -1 into the query.
     ''' </summary>
     Public Sub Keyword_Process_Reset()
-        _state.PageEnd = -1
+        _state.KeywordTypeId = -1
     End Sub
     ''' <summary>
     ''' The record count is filled after the grid so it reflects the reloaded table.
@@ -110,14 +110,14 @@ Partial Public Class frmManager
         Dim word As String
         ' Fill adds rows to whatever the table already holds. Clearing first keeps the previous
         ' query's rows out of the grid.
-        _state.ResultTable.Clear()
+        _state.KeywordTable.Clear()
         ' -
         word = Support.AssemblyResolver.ComposeText(6, 5L, 1261704505) & CStr(currentId)
         ' The page end is written into the query text before any report clause is added. After
         ' Keyword_Process_Reset the value written is -1.
-        word = Replace(word, Support.AssemblyResolver.ComposeText(6, 10L, 1261704553), CStr(_state.PageEnd))
+        word = Replace(word, Support.AssemblyResolver.ComposeText(6, 10L, 1261704553), CStr(_state.KeywordTypeId))
         ' - Reports
-        If _state.IsDirty Then
+        If _state.IsKeywordFilterOn Then
             ' Report filters apply only while the state is dirty. Otherwise the base query runs
             ' unfiltered. Each report either appends a clause or replaces a placeholder in the
             ' base text.
@@ -140,11 +140,11 @@ Partial Public Class frmManager
         ' - Order By
         word = word & Support.AssemblyResolver.ComposeText(2, 3L, 1261704644)
         ' -
-        _state.ResultTable.Clear()
+        _state.KeywordTable.Clear()
         command.CommandText = word
         _state.Adapter.SelectCommand = command
         _state.Adapter.SelectCommand.ExecuteNonQuery()
-        _state.Adapter.Fill(_state.ResultTable)
+        _state.Adapter.Fill(_state.KeywordTable)
     End Sub
     ''' <summary>
     ''' Returns -1 when no row matches. The lookup is also limited to the current id. Only the first

@@ -9,7 +9,7 @@ Namespace WindowsApplication1
             bReturn = False
             sSQL = "SELECT Keyword_Id FROM ZaltaNo.Script_Definition_Data.Keyword WHERE Keyword_Desc = '" & Replace(sKeyword, "'", "''") & _
                    "' AND Plan_Id = " & currentId & _
-                   " AND General_Desc = " & _state.RecordEnd
+                   " AND General_Desc = " & _state.CountryId
             Db_Data_Execute("Keyword_Helper_IsKeywordAvailable", sSQL)
             If Support.Database.ResultTable.Rows.Count > 0 Then
                 bReturn = True
@@ -19,7 +19,7 @@ Namespace WindowsApplication1
         End Function
 
         Sub Keyword_Helper_GetCurrentKeywordId()
-            _state.TotalRows = GetGridView().CurrentRow.Cells(0).Value
+            _state.KeywordId = GetGridView().CurrentRow.Cells(0).Value
         End Sub
 
         'Interface
@@ -74,7 +74,7 @@ Namespace WindowsApplication1
 
         'Record Count
         Sub Keyword_RecordCount_lblRecordCountKeyword_Fill()
-            GetValueLabel().Text = _state.ResultTable.Rows.Count & " Record(s)"
+            GetValueLabel().Text = _state.KeywordTable.Rows.Count & " Record(s)"
         End Sub
         'End Record Count
 
@@ -163,7 +163,7 @@ Namespace WindowsApplication1
         Sub Keyword_Edit_Process_Add()
             commandText = "INSERT INTO ZaltaNo.Script_Definition_Data.Keyword (Plan_Id, Map_Object_Id, Keyword_Desc, Keyword_Note, Status ) " & vbCrLf & _
                           "VALUES (" & currentId & ", " & _
-                          _state.PageEnd & ", " & _
+                          _state.KeywordTypeId & ", " & _
                           "'" & Replace(Keyword_Interface_txtKeyword_Get(), "'", "''") & "', " & _
                           "'" & Replace(Keyword_Interface_txtNoteKeyword_Get(), "'", "''") & "', " & _
                           "'" & Replace(Keyword_Interface_cmbStatusKeyword_Get(), "'", "''") & "'" & _

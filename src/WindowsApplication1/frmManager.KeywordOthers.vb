@@ -136,7 +136,7 @@ Keyword_Others_Process_LabelNote_01:
     Public Sub Keyword_Others_DeleteDuplicate_Process_DeleteDuplicate()
         Dim tmpDeleteDuplicate As Object
         Do While True
-            tmpDeleteDuplicate = AssemblyResolver.ComposeText(5, 5L, 1261707016) & CStr(_state.PageEnd)
+            tmpDeleteDuplicate = AssemblyResolver.ComposeText(5, 5L, 1261707016) & CStr(_state.KeywordTypeId)
 
             Db_Data_Execute(AssemblyResolver.ComposeText(1, 6L, 1261713281), TryCast(tmpDeleteDuplicate, String))
 
@@ -165,7 +165,7 @@ Keyword_Others_Process_LabelNote_01:
             node = xmlDoc.CreateNavigator()
             nodeList = CType(node, XPathNavigator).Select(AssemblyResolver.ComposeText(0, 3L, 1261707202))
             Do While nodeList.MoveNext()
-                commandText = AssemblyResolver.ComposeText(3, 4L, 1261706795) & CStr(currentId) & AssemblyResolver.ComposeText(7, 4L, 1261710341) & CStr(_state.PageEnd) & AssemblyResolver.ComposeText(5, 4L, 1261709415) & Replace(nodeList.Current.GetAttribute(AssemblyResolver.ComposeText(5, 15L, 1261706871), AssemblyResolver.ComposeText(8, 11L, 1261713076)), "'", "''") & AssemblyResolver.ComposeText(7, 9L, 1261707609)
+                commandText = AssemblyResolver.ComposeText(3, 4L, 1261706795) & CStr(currentId) & AssemblyResolver.ComposeText(7, 4L, 1261710341) & CStr(_state.KeywordTypeId) & AssemblyResolver.ComposeText(5, 4L, 1261709415) & Replace(nodeList.Current.GetAttribute(AssemblyResolver.ComposeText(5, 15L, 1261706871), AssemblyResolver.ComposeText(8, 11L, 1261713076)), "'", "''") & AssemblyResolver.ComposeText(7, 9L, 1261707609)
                 Db_Data_Execute(AssemblyResolver.ComposeText(3, 9L, 1261713329), commandText)
             Loop
             Exit Do

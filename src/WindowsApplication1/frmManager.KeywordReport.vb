@@ -17,7 +17,7 @@ Partial Public Class frmManager
 
     Public Sub Keyword_Process_Move()
         Dim lTypeId As Long = Keyword_Helper_GetKeywordTypeId(UrlType_Interface_cmbUrlType_Get())
-        Dim strSql As String = AssemblyResolver.ComposeText(3, 9L, 1261703845) & lTypeId & AssemblyResolver.ComposeText(4, 5L, 1261703812) & _state.TotalRows
+        Dim strSql As String = AssemblyResolver.ComposeText(3, 9L, 1261703845) & lTypeId & AssemblyResolver.ComposeText(4, 5L, 1261703812) & _state.KeywordId
         Db_Data_Execute(AssemblyResolver.ComposeText(4, 3L, 1261713341), strSql)
     End Sub
 
@@ -169,12 +169,12 @@ Partial Public Class frmManager
             Exit Sub
         End If
 
-        Me._state.IsDirty = True
+        Me._state.IsKeywordFilterOn = True
 
         ' Fill table
         Keyword_Process_Fill()
 
-        Me._state.IsDirty = False
+        Me._state.IsKeywordFilterOn = False
     End Sub
 
 #End Region

@@ -17,10 +17,10 @@ Partial Public Class frmManager
     ''' </summary>
     Public Sub Keyword_Report_Process_GetReportColumns()
         'Get Catalog Report ID
-        _state.ResultOffset = -1
-        _state.ResultLimit = -1
-        _state.ResultTotal = -1
-        _state.ResultCount = -1
+        _state.ReportValueColumn = -1
+        _state.ReportNoteColumn = -1
+        _state.ReportIndexColumn = -1
+        _state.ReportFirstLine = -1
         ' Doubling single quotes keeps the keyword inside the N'' Unicode literal.
         commandText = "SELECT * FROM XX_REPORT_DETAIL WHERE Catalog_Name_Value=N'" & Replace(Keyword_Report_Interface_cmbValue1KeywordMain_Get(), "'", "''") & "'"
         Db_Data_Execute("sys_catalogReport", commandText)
@@ -28,20 +28,20 @@ Partial Public Class frmManager
         ' When no row matches, all four settings stay at -1.
         If Support.Database.ResultTable.Rows.Count > 0 Then
             If IsDBNull(Support.Database.ResultTable.Rows(0)("CATALOG_ID")) = False Then
-                _state.ResultOffset = CLng(Support.Database.ResultTable.Rows(0)("CATALOG_ID"))
+                _state.ReportValueColumn = CLng(Support.Database.ResultTable.Rows(0)("CATALOG_ID"))
             End If
 
             'Get Catalog Note ID
             If IsDBNull(Support.Database.ResultTable.Rows(0)("CATALOG_SUMMARIZE_ID")) = False Then
-                _state.ResultLimit = CLng(Support.Database.ResultTable.Rows(0)("CATALOG_SUMMARIZE_ID"))
+                _state.ReportNoteColumn = CLng(Support.Database.ResultTable.Rows(0)("CATALOG_SUMMARIZE_ID"))
             End If
 
             If IsDBNull(Support.Database.ResultTable.Rows(0)("REQUIRE_REPORT_TIME")) = False Then
-                _state.ResultTotal = CLng(Support.Database.ResultTable.Rows(0)("REQUIRE_REPORT_TIME"))
+                _state.ReportIndexColumn = CLng(Support.Database.ResultTable.Rows(0)("REQUIRE_REPORT_TIME"))
             End If
 
             If IsDBNull(Support.Database.ResultTable.Rows(0)("INPUT_PARAMETER_NUM")) = False Then
-                _state.ResultCount = CLng(Support.Database.ResultTable.Rows(0)("INPUT_PARAMETER_NUM"))
+                _state.ReportFirstLine = CLng(Support.Database.ResultTable.Rows(0)("INPUT_PARAMETER_NUM"))
             End If
         End If
 
@@ -61,15 +61,15 @@ Partial Public Class frmManager
         For Each sLine In sFileContent
             iIndex += 1
 
-            ' With no settings row for the catalog (ResultOffset -1) no line is read.
-            If iIndex >= _state.ResultCount And _state.ResultOffset > -1 Then
-                ' ResultOffset, ResultLimit and ResultTotal are zero-based positions into the
+            ' With no settings row for the catalog (ReportValueColumn -1) no line is read.
+            If iIndex >= _state.ReportFirstLine And _state.ReportValueColumn > -1 Then
+                ' ReportValueColumn, ReportNoteColumn and ReportIndexColumn are zero-based positions into the
                 ' tab-split fields of the line.
                 Dim sArray() As String = sLine.Split(vbTab)
 
-                Array_Add(sFileValue1, sArray(_state.ResultOffset))
-                Array_Add(sFileNote, Support.AssemblyResolver.NormalizeText(sArray(_state.ResultLimit), 376, 301))
-                Array_Add(sFileIndex, Support.AssemblyResolver.NormalizeText(sArray(_state.ResultTotal), 942, 1019))
+                Array_Add(sFileValue1, sArray(_state.ReportValueColumn))
+                Array_Add(sFileNote, Support.AssemblyResolver.NormalizeText(sArray(_state.ReportNoteColumn), 376, 301))
+                Array_Add(sFileIndex, Support.AssemblyResolver.NormalizeText(sArray(_state.ReportIndexColumn), 942, 1019))
             End If
         Next
 
@@ -114,7 +114,7 @@ Partial Public Class frmManager
             vSource(2) = ","
 
             'Catalog Name
-            vSource(3) = CStr(_state.PageEnd)
+            vSource(3) = CStr(_state.KeywordTypeId)
 
             vSource(4) = ","
 
@@ -140,7 +140,7 @@ Partial Public Class frmManager
             vSource(12) = ")"
 
 
-            ' With currentId 12, PageEnd 5, name "red wool scarf", note "" and time "7", this
+            ' With currentId 12, KeywordTypeId 5, name "red wool scarf", note "" and time "7", this
             ' gives INSERT INTO XX_REPORT_DETAIL VALUES(12,5,N'red wool scarf',3,0,7).
             vSql2 = String.Concat(vSource)
 
@@ -152,7 +152,7 @@ Partial Public Class frmManager
     End Sub
 
     ''' <summary>
-    ''' Returns False after a message when PageEnd is still -1 or the settings path names no
+    ''' Returns False after a message when KeywordTypeId is still -1 or the settings path names no
     ''' existing file. The import reads that path with File.ReadAllLines, so it should only run
     ''' after this passes.
     ''' </summary>
@@ -162,7 +162,7 @@ Partial Public Class frmManager
         Dim bCheck As Boolean
 
         'Check If
-        bCheck = _state.PageEnd = -1
+        bCheck = _state.KeywordTypeId = -1
         If bCheck = True Then
             bResult = False
             MsgBox("Path Of ""Keyword"" folder have not been founded? Please go to the setting form to fill it. If your ""Database"" is undefined, please left blank.", MsgBoxStyle.OkOnly)

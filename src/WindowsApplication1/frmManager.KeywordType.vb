@@ -124,7 +124,7 @@ Partial Public Class frmManager
             Exit Sub
         End If
 
-        _state.PageEnd = lKeywordTypeId
+        _state.KeywordTypeId = lKeywordTypeId
         KeywordType_Edit_Process_Delete()
         KeywordType_Edit_Process_Clear()
         FillKeywordTypeCombo()
@@ -133,7 +133,7 @@ Partial Public Class frmManager
         KeywordType_Edit_Process_Clear()
     End Sub
     Sub KeywordType_Edit_Event_Refresh()
-        _state.PageEnd = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(KeywordType_Interface_cmbKeywordType_Get)
+        _state.KeywordTypeId = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(KeywordType_Interface_cmbKeywordType_Get)
 
         FillKeywordAndUrl()
     End Sub
@@ -153,16 +153,16 @@ Partial Public Class frmManager
     Sub KeywordType_Edit_Process_Add()
         KeywordType_Helper_CreateNewKeywordType(KeywordType_Interface_cmbKeywordType_Get)
 
-        _state.PageEnd = Keyword_Helper_GetKeywordTypeId(KeywordType_Interface_cmbKeywordType_Get)
+        _state.KeywordTypeId = Keyword_Helper_GetKeywordTypeId(KeywordType_Interface_cmbKeywordType_Get)
 
     End Sub
     Sub KeywordType_Edit_Process_Update()
-        Dim sSQL = Support.AssemblyResolver.ComposeText(2, 13L, 1261704967) & Replace(KeywordType_Interface_cmbKeywordType_Get(), "'", "''") & Support.AssemblyResolver.ComposeText(5, 1L, 1261705069) & CStr(_state.PageEnd)
+        Dim sSQL = Support.AssemblyResolver.ComposeText(2, 13L, 1261704967) & Replace(KeywordType_Interface_cmbKeywordType_Get(), "'", "''") & Support.AssemblyResolver.ComposeText(5, 1L, 1261705069) & CStr(_state.KeywordTypeId)
 
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(5, 14L, 1261713340), sSQL)
     End Sub
     Sub KeywordType_Edit_Process_Delete()
-        commandText = Support.AssemblyResolver.ComposeText(8, 3L, 1261705028) & CStr(_state.PageEnd)
+        commandText = Support.AssemblyResolver.ComposeText(8, 3L, 1261705028) & CStr(_state.KeywordTypeId)
 
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(2, 10L, 1261713282), commandText)
     End Sub

@@ -137,10 +137,10 @@ Partial Public Class frmManager
             TmpBoolean2 = KeywordType_Helper_IsKeywordTypeAvailable(OutputInput_Interface_cmbKeywordUrlType_Get) = False
             If TmpBoolean2 = True Then
                 KeywordType_Helper_CreateNewKeywordType(OutputInput_Interface_cmbKeywordUrlType_Get())
-                _state.Depth = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(OutputInput_Interface_cmbKeywordUrlType_Get())
+                _state.TargetKeywordTypeId = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(OutputInput_Interface_cmbKeywordUrlType_Get())
                 FillKeywordTypeCombo()
             Else
-                _state.Depth = Keyword_Helper_GetKeywordTypeId(OutputInput_Interface_cmbKeywordUrlType_Get())
+                _state.TargetKeywordTypeId = Keyword_Helper_GetKeywordTypeId(OutputInput_Interface_cmbKeywordUrlType_Get())
             End If
         Else
             'Url
@@ -150,15 +150,15 @@ Partial Public Class frmManager
                 If TmpBoolean2 = True Then
                     ' For URL types, the create call itself returns the new id, so no separate
                     ' lookup is needed.
-                    _state.Offset = UrlType_Helper_CreateNewUrlType(OutputInput_Interface_cmbKeywordUrlType_Get())
+                    _state.TargetUrlTypeId = UrlType_Helper_CreateNewUrlType(OutputInput_Interface_cmbKeywordUrlType_Get())
                     LoadUrlTypeData()
                 Else
-                    _state.Offset = UrlType_Helper_GetUrlTypeId(OutputInput_Interface_cmbKeywordUrlType_Get())
+                    _state.TargetUrlTypeId = UrlType_Helper_GetUrlTypeId(OutputInput_Interface_cmbKeywordUrlType_Get())
                 End If
             End If
         End If
-        ' This runs only after Depth or Offset has been set above, so the import sees the chosen
-        ' type.
+        ' This runs only after TargetKeywordTypeId or TargetUrlTypeId has been set above, so the
+        ' import sees the chosen type.
         OutputInputImport_Process_Start()
         OutputInput_Interface_txtOutputInput_Fill("Keyword Process.")
         TmpBoolean3 = (OutputInput_Interface_cmbInputType_Get() = "")
@@ -196,7 +196,7 @@ Partial Public Class frmManager
         If TmpBoolean = True Then
             Exit Sub
         End If
-        OutputInputImport_Process_Write(_state.TagHints)
+        OutputInputImport_Process_Write(_state.UniqueNewItems)
     End Sub
     Sub OutputInputImport_Process_PopulateOption()
         Dim TmpScript As IConvertible
@@ -210,18 +210,18 @@ Partial Public Class frmManager
         Next
     End Sub
     Sub OutputInputImport_Process_GetInput()
-        Array_Clear(_state.TagValues)
+        Array_Clear(_state.InputItems)
         ' Trimming first drops blank lines at either end, but blank lines in the middle remain as
         ' empty entries. For example, "a" CRLF CRLF "b" splits into {"a", "", "b"}, and empty text
         ' gives a single empty entry. Lines separated by a lone LF are not split.
-        _state.TagValues = Keyword_Interface_txtUrl_Get.Trim.Split(New String() {vbNewLine}, StringSplitOptions.None)
+        _state.InputItems = Keyword_Interface_txtUrl_Get.Trim.Split(New String() {vbNewLine}, StringSplitOptions.None)
     End Sub
     Sub OutputInputImport_Process_GetInputFromResearch()
         Dim tmpCounter As Integer
         Dim tmpLimit As Integer
         Dim tmpCondition As Boolean
         Dim tmpCondition2 As Boolean
-        Array_Clear(_state.TagValues)
+        Array_Clear(_state.InputItems)
         ' An empty grid gives a limit of -1, so no rows are read and the list stays cleared.
         tmpLimit = ResultsGrid.Rows.Count - 1
         For tmpCounter = 0 To tmpLimit
@@ -231,7 +231,7 @@ Partial Public Class frmManager
                 ' trimming. The value collected is the row's Url cell.
                 tmpCondition2 = Convert.ToString(ResultsGrid.Rows(tmpCounter).Cells("Keywords").Value).Trim.Length > 0
                 If tmpCondition2 = True Then
-                    Array_Add(_state.TagValues, (ResultsGrid.Rows(tmpCounter).Cells("Url").Value))
+                    Array_Add(_state.InputItems, (ResultsGrid.Rows(tmpCounter).Cells("Url").Value))
                 End If
             End If
         Next

@@ -11,35 +11,35 @@ Partial Public Class frmManager
     Private GroupValues() As String
 
     ''' <summary>
-    ''' Rebuilds TagLabels from TagValues and skips blank or whitespace-only entries. Returns False
-    ''' when TagValues is missing or nothing usable remains.
+    ''' Rebuilds CleanInputItems from InputItems and skips blank or whitespace-only entries. Returns
+    ''' False when InputItems is missing or nothing usable remains.
     ''' </summary>
     Public Function OutputInputImport_Process_GetRootUrlList() As Boolean
         Dim bResult As Boolean
-        If (IsNothing(_state.TagValues) = True) Then
+        If (IsNothing(_state.InputItems) = True) Then
             MsgBox("Error")
             bResult = False
             Return bResult
         End If
 
         bResult = True
-        Array_Clear(_state.TagLabels)
-        For i = 0 To _state.TagValues.Length - 1
-            If Len(Trim(_state.TagValues(i))) > 0 Then
+        Array_Clear(_state.CleanInputItems)
+        For i = 0 To _state.InputItems.Length - 1
+            If Len(Trim(_state.InputItems(i))) > 0 Then
                 If OutputInput_Interface_chkBaseOutputInput_Get() = True Then
                     ' With the checkbox set, each entry is cut down to its keyword. Otherwise only
                     ' "|", "(" and "~" are removed, so "a|b(c~" becomes "abc".
-                    _state.TagValues(i) = Global.Support.TextResources.ExtractKeyword(_state.TagValues(i))
+                    _state.InputItems(i) = Global.Support.TextResources.ExtractKeyword(_state.InputItems(i))
                 Else
-                    _state.TagValues(i) = Replace(_state.TagValues(i), "|", "")
-                    _state.TagValues(i) = Replace(_state.TagValues(i), "(", "")
-                    _state.TagValues(i) = Replace(_state.TagValues(i), "~", "")
+                    _state.InputItems(i) = Replace(_state.InputItems(i), "|", "")
+                    _state.InputItems(i) = Replace(_state.InputItems(i), "(", "")
+                    _state.InputItems(i) = Replace(_state.InputItems(i), "~", "")
                 End If
-                Array_Add(_state.TagLabels, _state.TagValues(i))
+                Array_Add(_state.CleanInputItems, _state.InputItems(i))
             End If
         Next
 
-        If IsNothing(_state.TagLabels) = True Then
+        If IsNothing(_state.CleanInputItems) = True Then
             bResult = False
             MsgBox("No Valid OutputInput Urls - Exiting Process")
         End If
@@ -52,11 +52,11 @@ Partial Public Class frmManager
         Dim bActive As Boolean
         bResult = True
         Array_Clear(GroupColumns)
-        For i = 0 To _state.TagLabels.Length - 1
-            ' Expects TagLabels filled by GetRootUrlList; if it is Nothing, reading Length throws.
-            bActive = OutputInputImport_Helper_IsInBadList(_state.TagLabels(i)) = False
+        For i = 0 To _state.CleanInputItems.Length - 1
+            ' Expects CleanInputItems filled by GetRootUrlList; if it is Nothing, reading Length throws.
+            bActive = OutputInputImport_Helper_IsInBadList(_state.CleanInputItems(i)) = False
             If bActive = True Then
-                Array_Add(GroupColumns, _state.TagLabels(i))
+                Array_Add(GroupColumns, _state.CleanInputItems(i))
             End If
         Next
 
@@ -78,11 +78,11 @@ Partial Public Class frmManager
         lCount = 0
 
         Array_Clear(GroupValues)
-        For i = 0 To _state.TagLabels.Length - 1
-            bActive = OutputInputImport_Helper_IsAvailable(Trim(_state.TagLabels(i))) = False
+        For i = 0 To _state.CleanInputItems.Length - 1
+            bActive = OutputInputImport_Helper_IsAvailable(Trim(_state.CleanInputItems(i))) = False
 
             If bActive = True Then
-                Array_Add(GroupValues, _state.TagLabels(i))
+                Array_Add(GroupValues, _state.CleanInputItems(i))
             End If
         Next
 
@@ -99,16 +99,16 @@ Partial Public Class frmManager
         Dim bResult As Boolean
         Dim aDistinct As IEnumerable(Of String)
         bResult = True
-        ' With no new entries this returns True and leaves TagHints as it was.
+        ' With no new entries this returns True and leaves UniqueNewItems as it was.
         If IsNothing(GroupValues) = True Then
             Return bResult
         End If
-        Array_Clear(_state.TagHints)
+        Array_Clear(_state.UniqueNewItems)
         ' Distinct keeps the first occurrence of each value in input order and compares
         ' case-sensitively, so "A" and "a" both survive.
         aDistinct = GroupValues.Distinct()
-        _state.TagHints = aDistinct.ToArray()
-        If IsNothing(_state.TagHints) = True Then
+        _state.UniqueNewItems = aDistinct.ToArray()
+        If IsNothing(_state.UniqueNewItems) = True Then
             bResult = False
             MsgBox("No Unique OutputInput Items to Process")
         End If
@@ -116,9 +116,9 @@ Partial Public Class frmManager
     End Function
 
     Public Sub OutputInputImport_Process_GetUniqueSort()
-        ' Sorts in place with the default comparer and throws if TagHints is Nothing, so GetUnique
+        ' Sorts in place with the default comparer and throws if UniqueNewItems is Nothing, so GetUnique
         ' must have filled it first.
-        Array.Sort(_state.TagHints)
+        Array.Sort(_state.UniqueNewItems)
     End Sub
 
     Public Function OutputInputImport_Helper_IsAvailable(ByVal sInput As String) As Boolean
@@ -132,7 +132,7 @@ Partial Public Class frmManager
         ' entry for those types.
         If OutputInput_Interface_cmbInputType_Get() <> "Tweets" Then Return bResult
         ' Single quotes in the input are doubled so the value stays one SQL string literal.
-        sSQL = "'" & Replace(sInput, "'", "''") & "' AND  [" & CStr(currentId) & " ] = " & CStr(_state.RecordEnd)
+        sSQL = "'" & Replace(sInput, "'", "''") & "' AND  [" & CStr(currentId) & " ] = " & CStr(_state.CountryId)
         Db_Data_Execute(Us_Sql_SELECT_COUNT_FROM, sSQL)
 
         bResultDb = Global.Support.Database.ResultTable.Rows.Count > 0
@@ -192,25 +192,25 @@ Partial Public Class frmManager
             Exit Sub
         End If
 
-        ' Each element is written as its own insert. Tweets records carry Depth and Urls records
-        ' carry Offset.
+        ' Each element is written as its own insert. Tweets records carry TargetKeywordTypeId and
+        ' Urls records carry TargetUrlTypeId.
         For i = 0 To asArray.Count - 1
             bActive = OutputInput_Interface_cmbInputType_Get() = "Tweets"
             If bActive = True Then
-                bActiveString = _state.CurrentUrl = "New"
+                bActiveString = _state.Language = "New"
                 If bActiveString = True Then
-                    sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.Depth) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                    sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetKeywordTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                 Else
-                    sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.Depth) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                    sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetKeywordTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                 End If
             Else
                 bActiveString = OutputInput_Interface_cmbInputType_Get() = "Urls"
                 If bActiveString = True Then
-                    bActive = _state.CurrentUrl = "New"
+                    bActive = _state.Language = "New"
                     If bActive = True Then
-                        sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.Offset) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                        sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetUrlTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                     Else
-                        sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.Offset) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                        sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetUrlTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                     End If
                 End If
             End If

@@ -169,7 +169,7 @@ Partial Public Class frmManager
     ''' whichever runs last decides the data shown.
     ''' </summary>
     Public Sub SettingOption_Interface_dgSettingOption_Initialize()
-        GetEntryGrid().DataSource = _state.LoadedTable
+        GetEntryGrid().DataSource = _state.ReportDetailTable
     End Sub
 
     Public Sub SettingOption_Interface_dgSettingOption_Fill()

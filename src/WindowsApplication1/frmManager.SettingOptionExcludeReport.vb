@@ -9,10 +9,10 @@ Partial Public Class frmManager
     ''' While the exclusion list is off (IsReportReady False) the array stays Nothing.
     ''' </summary>
     Public Sub SettingOption__Exclude_Process_FillArray()
-        Array_Clear(_state.LoadedKeys)
+        Array_Clear(_state.ExcludeWords)
         If IsReportReady Then
             For i As Integer = 0 To StagingTable.Rows.Count - 1
-                Array_Add(_state.LoadedKeys, Convert.ToString(StagingTable.Rows(i)(cExclude)))
+                Array_Add(_state.ExcludeWords, Convert.ToString(StagingTable.Rows(i)(cExclude)))
             Next
         End If
     End Sub
@@ -79,7 +79,7 @@ Partial Public Class frmManager
     ''' SettingList_Process_Reset hid.
     ''' </summary>
     Public Sub SettingList__Report_Process_SetUp()
-        GetEntryGrid().DataSource = _state.LoadedTable
+        GetEntryGrid().DataSource = _state.ReportDetailTable
 
         GetFooterLabel2().Visible = True
         GetSubtitleLabel().Visible = True

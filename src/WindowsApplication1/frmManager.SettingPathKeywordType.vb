@@ -189,14 +189,14 @@ Partial Public Class frmManager
         Return GetSearchTextBox2().Text.ToString
     End Function
     Private Sub OnKeywordTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TargetComboBox.SelectedIndexChanged
-        ' PageEnd holds the id of the selected keyword type, and the keyword and URL lists are
+        ' KeywordTypeId holds the id of the selected keyword type, and the keyword and URL lists are
         ' filled for that type.
-        Me._state.PageEnd = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(KeywordType_Interface_cmbKeywordType_Get)
+        Me._state.KeywordTypeId = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(KeywordType_Interface_cmbKeywordType_Get)
         FillKeywordAndUrl()
     End Sub
     Public Sub KeywordType_Process_Initialize()
         'clear type object...
-        Me._state.PageEnd = -1
+        Me._state.KeywordTypeId = -1
         FillKeywordTypeCombo()
 
         KeywordType_Edit_Interface_CmbCommandKeywordType_Add("Interface_CmbCommand")

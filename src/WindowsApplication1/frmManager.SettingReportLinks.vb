@@ -123,13 +123,13 @@ Partial Public Class frmManager
         command.CommandText = commandText
         _state.Adapter.SelectCommand = command
 
-        _state.Adapter.Fill(_state.LoadedTable)
+        _state.Adapter.Fill(_state.ReportDetailTable)
 
     End Sub
 
     Public Sub SettingOption__Report_Data_Clear()
 
-        _state.LoadedTable.Clear()
+        _state.ReportDetailTable.Clear()
 
     End Sub
 
@@ -170,7 +170,7 @@ Partial Public Class frmManager
 
     Public Function Mode_Helper_IsCategoryValid() As Boolean
 
-        commandText = MANAGER_CATEGORY_SELECT & CStr(_state.RecordEnd)
+        commandText = MANAGER_CATEGORY_SELECT & CStr(_state.CountryId)
         Db_Data_Execute(AssemblyResolver.ComposeText(6, 12L, 1261713297), commandText)
 
         If Database.ResultTable.Rows.Count > 0 Then

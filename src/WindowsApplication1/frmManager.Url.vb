@@ -34,7 +34,7 @@ Partial Public Class frmManager
     ''' Resetting takes effect on the next Url_Data_Open, which writes this -1 into the query.
     ''' </summary>
     Public Sub Url_Process_Reset()
-        _state.PageCount = -1
+        _state.UrlTypeId = -1
     End Sub
     ''' <summary>
     ''' The grid is bound again on every fill, because the research tab binds another table to it.
@@ -42,7 +42,7 @@ Partial Public Class frmManager
     ''' </summary>
     Public Sub Url_Process_Fill()
         Url_Data_Open()
-        GetResultsGrid().DataSource = _state.CacheTable
+        GetResultsGrid().DataSource = _state.UrlTable
         Url_RecordCount_lblRecordCountUrl_Fill()
     End Sub
 #End Region
@@ -53,7 +53,7 @@ Partial Public Class frmManager
     ''' </summary>
     Public Sub Url_Process_FillNote()
         Url_Interface_CmbNote_Clear()
-        For Each oRow As DataRow In _state.CacheTable.DefaultView.ToTable(True, "Note").Rows
+        For Each oRow As DataRow In _state.UrlTable.DefaultView.ToTable(True, "Note").Rows
             Url_Interface_CmbNote_Add(Convert.ToString(oRow("Note")))
         Next
     End Sub
@@ -80,7 +80,7 @@ Partial Public Class frmManager
 
 #Region "Url Edit"
     ''' <summary>
-    ''' The new url goes into the current category (currentId) and url type (_state.PageCount).
+    ''' The new url goes into the current category (currentId) and url type (_state.UrlTypeId).
     ''' </summary>
     Public Sub Url_Process_Add()
         command.Parameters.Clear()
@@ -89,7 +89,7 @@ Partial Public Class frmManager
         command.Parameters.AddWithValue("Note", Url_Interface_cmbNote_Get())
         command.Parameters.AddWithValue("Status", Url_Interface_CmbStatusUrl_Get())
         command.Parameters.AddWithValue("Category_Id", currentId)
-        command.Parameters.AddWithValue("UrlType_Id", _state.PageCount)
+        command.Parameters.AddWithValue("UrlType_Id", _state.UrlTypeId)
         Db_Data_Execute("ManagerUrls", "INSERT INTO LINKS (URL, Note, Status, Category_Id, UrlType_Id) VALUES (?, ?, ?, ?, ?)")
         ' The shared command is cleared so these parameters are not passed to the next statement.
         command.Parameters.Clear()

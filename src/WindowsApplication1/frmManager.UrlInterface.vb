@@ -16,10 +16,10 @@ Partial Public Class frmManager
 
         Dim sql As String
 
-        _state.CacheTable.Clear()
-        ' The base query takes currentId and _state.PageCount by string concatenation, so both
+        _state.UrlTable.Clear()
+        ' The base query takes currentId and _state.UrlTypeId by string concatenation, so both
         ' must hold their current values before this call.
-        sql = Support.AssemblyResolver.ComposeText(4, 1L, 1261700942) & currentId & Support.AssemblyResolver.ComposeText(6, 4L, 1261705883) & _state.PageCount
+        sql = Support.AssemblyResolver.ComposeText(4, 1L, 1261700942) & currentId & Support.AssemblyResolver.ComposeText(6, 4L, 1261705883) & _state.UrlTypeId
         '--------------------------------------------
 
         If IsDirty Then
@@ -45,12 +45,12 @@ Partial Public Class frmManager
 
         '--------------------------------------------
 
-        _state.CacheTable.Clear()
+        _state.UrlTable.Clear()
         command.CommandText = sql
         _state.Adapter.SelectCommand = command
         _state.Adapter.SelectCommand.ExecuteNonQuery()
-        ' The record count label reads CacheTable, so it matches only the query from this call.
-        _state.Adapter.Fill(_state.CacheTable)
+        ' The record count label reads UrlTable, so it matches only the query from this call.
+        _state.Adapter.Fill(_state.UrlTable)
 
     End Sub
 
@@ -202,7 +202,7 @@ Partial Public Class frmManager
 
     Sub Url_RecordCount_lblRecordCountUrl_Fill()
         ' Call this after Url_Data_Open so the count reflects the latest fill.
-        GetStatusLabelValue().Text = _state.CacheTable.Rows.Count & " Records"
+        GetStatusLabelValue().Text = _state.UrlTable.Rows.Count & " Records"
     End Sub
 
 #End Region

@@ -92,13 +92,13 @@ Partial Public Class frmManager
     Public Sub Url_List_Move_Process_Start()
 
         If Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(8, 11L, 1261703531) Then
-            _state.CacheKey = UrlType_Interface_cmbUrlType_Get() & AssemblyResolver.ComposeText(5, 5L, 1261700112)
+            _state.TargetUrlTypeName = UrlType_Interface_cmbUrlType_Get() & AssemblyResolver.ComposeText(5, 5L, 1261700112)
         ElseIf Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(7, 8L, 1261700479) Then
-            _state.CacheKey = UrlType_Interface_cmbUrlType_Get() & AssemblyResolver.ComposeText(3, 13L, 1261700122)
+            _state.TargetUrlTypeName = UrlType_Interface_cmbUrlType_Get() & AssemblyResolver.ComposeText(3, 13L, 1261700122)
         ElseIf Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(2, 13L, 1261700366) Then
-            _state.CacheKey = Replace(UrlType_Interface_cmbUrlType_Get(), AssemblyResolver.ComposeText(2, 10L, 1261700193), Url_List_Interface_cmbValue1UrlList_Get())
+            _state.TargetUrlTypeName = Replace(UrlType_Interface_cmbUrlType_Get(), AssemblyResolver.ComposeText(2, 10L, 1261700193), Url_List_Interface_cmbValue1UrlList_Get())
         ElseIf Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(8, 11L, 1261700368) Then
-            _state.CacheKey = Replace(UrlType_Interface_cmbUrlType_Get(), AssemblyResolver.ComposeText(6, 12L, 1261700203), Url_List_Interface_cmbValue1UrlList_Get())
+            _state.TargetUrlTypeName = Replace(UrlType_Interface_cmbUrlType_Get(), AssemblyResolver.ComposeText(6, 12L, 1261700203), Url_List_Interface_cmbValue1UrlList_Get())
         End If
 
         If Not Url_List_Move_Helper_IsUrlTypeAvailable() Then
@@ -112,7 +112,7 @@ Partial Public Class frmManager
             Exit Sub
         End If
         Dim i As Integer = 0
-        Dim ic As Integer = _state.CacheTable.Rows.Count - 1
+        Dim ic As Integer = _state.UrlTable.Rows.Count - 1
 
         While i <= ic
             flgSuccess = False
@@ -122,20 +122,20 @@ Partial Public Class frmManager
                     flgSuccess = True
                 End If
             ElseIf Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(4, 13L, 1261700476) Then
-                If Not IsDBNull(_state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(4, 11L, 1261705761))) Then
-                    If _state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(2, 11L, 1261705767)) = -1 Then
+                If Not IsDBNull(_state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(4, 11L, 1261705761))) Then
+                    If _state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(2, 11L, 1261705767)) = -1 Then
                         flgSuccess = True
                     End If
                 End If
             ElseIf Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(0, 6L, 1261700364) Then
-                If Not IsDBNull(_state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(6, 12L, 1261705763))) Then
-                    If _state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(7, 15L, 1261705762)) = Url_List_Interface_cmbValue1UrlList_Get() Then
+                If Not IsDBNull(_state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(6, 12L, 1261705763))) Then
+                    If _state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(7, 15L, 1261705762)) = Url_List_Interface_cmbValue1UrlList_Get() Then
                         flgSuccess = True
                     End If
                 End If
             ElseIf Url_List_Interface_CmbCommandUrlList_Get() = AssemblyResolver.ComposeText(1, 3L, 1261700377) Then
-                If Not IsDBNull(_state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(1, 12L, 1261705764))) Then
-                    If _state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(3, 15L, 1261705766)) <= Url_List_Interface_cmbValue1UrlList_Get() Then
+                If Not IsDBNull(_state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(1, 12L, 1261705764))) Then
+                    If _state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(3, 15L, 1261705766)) <= Url_List_Interface_cmbValue1UrlList_Get() Then
                         flgSuccess = True
                     End If
                 End If
@@ -148,7 +148,7 @@ Partial Public Class frmManager
                 sql = AssemblyResolver.ComposeText(2, 7L, 1261700172) & PkUrlType & _
                       AssemblyResolver.ComposeText(6, 7L, 1261700266) & _
                       AssemblyResolver.ComposeText(5, 6L, 1261700279) & _
-                      _state.CacheTable.Rows(i)(AssemblyResolver.ComposeText(6, 1L, 1261710541))
+                      _state.UrlTable.Rows(i)(AssemblyResolver.ComposeText(6, 1L, 1261710541))
 
                 Db_Data_Execute(AssemblyResolver.ComposeText(1, 2L, 1261713336), sql)
             End If
@@ -163,7 +163,7 @@ Partial Public Class frmManager
         Guid(0) = AssemblyResolver.ComposeText(1, 3L, 1261706423)
         Guid(1) = sName
         Guid(2) = AssemblyResolver.ComposeText(4, 5L, 1261709414)
-        Guid(3) = Replace(_state.CacheKey, "'", "''")
+        Guid(3) = Replace(_state.TargetUrlTypeName, "'", "''")
         Guid(4) = AssemblyResolver.ComposeText(5, 1L, 1261707611)
         Db_Data_Execute(AssemblyResolver.ComposeText(1, 12L, 1261713331), String.Concat(Guid))
     End Sub
@@ -174,7 +174,7 @@ Partial Public Class frmManager
         Guid(0) = AssemblyResolver.ComposeText(8, 1L, 1261710427)
         Guid(1) = CStr(currentId)
         Guid(2) = AssemblyResolver.ComposeText(2, 10L, 1261700228)
-        Guid(3) = Replace(_state.CacheKey, "'", "''")
+        Guid(3) = Replace(_state.TargetUrlTypeName, "'", "''")
         Guid(4) = AssemblyResolver.ComposeText(7, 13L, 1261713329)
         Db_Data_Execute(AssemblyResolver.ComposeText(0, 7L, 1261713303), String.Concat(Guid))
         Dim flgFind As Boolean = (Database.ResultTable.Rows.Count > 0)

@@ -46,7 +46,7 @@ Partial Public Class frmManager
         Strings(0) = AssemblyResolver.ComposeText(1, 0L, 1261700243)
         Strings(1) = CStr(currentId)
         Strings(2) = AssemblyResolver.ComposeText(1, 1L, 1261700231)
-        Strings(3) = _state.CacheKey
+        Strings(3) = _state.TargetUrlTypeName
         Strings(4) = AssemblyResolver.ComposeText(8, 3L, 1261713342)
         Result = String.Concat(Strings)
 
@@ -116,11 +116,11 @@ Partial Public Class frmManager
 
         Dim sQuery
 
-        sQuery = AssemblyResolver.ComposeText(4, 9L, 1261699872) & CStr(currentId) & AssemblyResolver.ComposeText(2, 10L, 1261705887) & CStr(_state.PageCount)
+        sQuery = AssemblyResolver.ComposeText(4, 9L, 1261699872) & CStr(currentId) & AssemblyResolver.ComposeText(2, 10L, 1261705887) & CStr(_state.UrlTypeId)
         Db_Data_Execute(AssemblyResolver.ComposeText(5, 13L, 1261713298), sQuery)
 
-        _state.CacheTableCopy = Database.ResultTable.Copy()
-        _state.CacheExpiry = -1
+        _state.AlexaUrlTable = Database.ResultTable.Copy()
+        _state.AlexaRowIndex = -1
 
         Url_List_UpdateAlexa_Process_Iterate()
 
@@ -128,11 +128,11 @@ Partial Public Class frmManager
     Public Sub Url_List_UpdateAlexa_Process_Iterate()
         Dim bHasNext As Boolean
 
-        _state.CacheExpiry += 1
-        bHasNext = _state.CacheExpiry < _state.CacheTableCopy.Rows.Count
+        _state.AlexaRowIndex += 1
+        bHasNext = _state.AlexaRowIndex < _state.AlexaUrlTable.Rows.Count
 
         If bHasNext Then
-            DocumentBrowser.Navigate(AssemblyResolver.ComposeText(5, 12L, 1261699942) & _state.CacheTableCopy.Rows(CInt(_state.CacheExpiry))(AssemblyResolver.ComposeText(1, 0L, 1261706195)))
+            DocumentBrowser.Navigate(AssemblyResolver.ComposeText(5, 12L, 1261699942) & _state.AlexaUrlTable.Rows(CInt(_state.AlexaRowIndex))(AssemblyResolver.ComposeText(1, 0L, 1261706195)))
         Else
             MsgBox(AssemblyResolver.ComposeText(1, 14L, 1261699915))
         End If
@@ -147,7 +147,7 @@ Partial Public Class frmManager
         If m.Groups(1).Success = True Then
 
             Dim sAlexaRank As String
-            sAlexaRank = AssemblyResolver.ComposeText(2, 6L, 1261700031) & m.Groups(1).ToString.Replace(AssemblyResolver.ComposeText(5, 8L, 1261699994), AssemblyResolver.ComposeText(4, 4L, 1261713080)).Replace(AssemblyResolver.ComposeText(6, 11L, 1261700073), AssemblyResolver.ComposeText(1, 1L, 1261713085)) & AssemblyResolver.ComposeText(1, 4L, 1261700073) & _state.CacheTableCopy.Rows(CInt(_state.CacheExpiry))(AssemblyResolver.ComposeText(5, 1L, 1261710542))
+            sAlexaRank = AssemblyResolver.ComposeText(2, 6L, 1261700031) & m.Groups(1).ToString.Replace(AssemblyResolver.ComposeText(5, 8L, 1261699994), AssemblyResolver.ComposeText(4, 4L, 1261713080)).Replace(AssemblyResolver.ComposeText(6, 11L, 1261700073), AssemblyResolver.ComposeText(1, 1L, 1261713085)) & AssemblyResolver.ComposeText(1, 4L, 1261700073) & _state.AlexaUrlTable.Rows(CInt(_state.AlexaRowIndex))(AssemblyResolver.ComposeText(5, 1L, 1261710542))
 
             Db_Data_Execute(AssemblyResolver.ComposeText(5, 3L, 1261713340), sAlexaRank)
         End If

@@ -106,7 +106,7 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub Url_Others_DeleteDuplicate_Process_DeleteDuplicate()
-        Dim _query As String = "GROUP BY url_url.url_id) a ON url_url.url_id = a.url_id WHERE a.urlc_cat>1 ORDER BY a.urlc_cat ,a.url_url DESC;" & Me._state.PageCount
+        Dim _query As String = "GROUP BY url_url.url_id) a ON url_url.url_id = a.url_id WHERE a.urlc_cat>1 ORDER BY a.urlc_cat ,a.url_url DESC;" & Me._state.UrlTypeId
         Db_Data_Execute("DrpDropTable", _query)
     End Sub
 
@@ -179,7 +179,7 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub Url_Others_Move_Event_Move()
-        ' Set has to run first because it stores the target type id in _state.Offset before the
+        ' Set has to run first because it stores the target type id in _state.TargetUrlTypeId before the
         ' move.
         Url_Others_Move_Process_Set()
         Url_Others_Move_Process_Move()
@@ -192,10 +192,10 @@ Partial Public Class frmManager
         ' A missing URL type is created and the url type data is reloaded. An existing one is only
         ' looked up by name.
         If Not UrlType_Helper_IsUrlTypeAvailable(Url_Others_Interface_cmbValue1UrlList_Get) Then
-            Me._state.Offset = UrlType_Helper_CreateNewUrlType(Url_Others_Interface_cmbValue1UrlList_Get)
+            Me._state.TargetUrlTypeId = UrlType_Helper_CreateNewUrlType(Url_Others_Interface_cmbValue1UrlList_Get)
             LoadUrlTypeData()
         Else
-            Me._state.Offset = UrlType_Helper_GetUrlTypeId(Url_Others_Interface_cmbValue1UrlList_Get)
+            Me._state.TargetUrlTypeId = UrlType_Helper_GetUrlTypeId(Url_Others_Interface_cmbValue1UrlList_Get)
         End If
     End Sub
 End Class

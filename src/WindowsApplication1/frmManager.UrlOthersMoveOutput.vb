@@ -59,7 +59,7 @@ Partial Public Class frmManager
                 ' insert
 
                 x = AssemblyResolver.ComposeText(4, 7L, 1261699760) & CStr(currentId) &
-                    AssemblyResolver.ComposeText(4, 9L, 1261710342) & CStr(_state.Offset) &
+                    AssemblyResolver.ComposeText(4, 9L, 1261710342) & CStr(_state.TargetUrlTypeId) &
                     AssemblyResolver.ComposeText(0, 15L, 1261709410) &
                     QuoteCellText(GetResultsGrid().Rows(y).Cells(AssemblyResolver.ComposeText(1, 11L, 1261706195)).Value) &
                     AssemblyResolver.ComposeText(2, 8L, 1261704166) &
@@ -221,7 +221,7 @@ Partial Public Class frmManager
 
             If y Then Exit Sub
 
-            y = _state.CacheOwner = AssemblyResolver.ComposeText(6, 9L, 1261699406)
+            y = _state.ResearchCommand = AssemblyResolver.ComposeText(6, 9L, 1261699406)
 
             If y Then
 
@@ -231,11 +231,11 @@ Partial Public Class frmManager
                 ' ***********************************************************
                 ' scrap
 
-                y = _state.CacheOwner = "https://www.google.com" Or
-                _state.CacheOwner = "http://www.ebay.com" Or
-                _state.CacheOwner = "http://www.amazon.fr" Or
-                _state.CacheOwner = "http://www.amazon.com" Or
-                _state.CacheOwner = "http://www.bing.com"
+                y = _state.ResearchCommand = "https://www.google.com" Or
+                _state.ResearchCommand = "http://www.ebay.com" Or
+                _state.ResearchCommand = "http://www.amazon.fr" Or
+                _state.ResearchCommand = "http://www.amazon.com" Or
+                _state.ResearchCommand = "http://www.bing.com"
 
                 If y = True Then
 

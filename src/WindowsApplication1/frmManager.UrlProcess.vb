@@ -30,7 +30,7 @@ Partial Public Class frmManager
     'Mark list as selected
     Public Sub Url_Process_SelectAll(ByVal bSelected As Boolean)
 
-        commandText = "UPDATE URL_LIST SET Selected=" & bSelected & " WHERE Note_Id = " & _state.PageCount
+        commandText = "UPDATE URL_LIST SET Selected=" & bSelected & " WHERE Note_Id = " & _state.UrlTypeId
 
         Db_Data_Execute("ManagerUrls", commandText)
 
@@ -40,7 +40,7 @@ Partial Public Class frmManager
     '/////////////////////////////////////////////////////
     Public Sub Url_Process_Delete(ByVal sMode As String)
 
-        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.PageCount
+        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.UrlTypeId
         If sMode = "Accepted" Then
             commandText = commandText & AssemblyResolver.ComposeText(1, 7L, 1261705279)
         Else
@@ -53,21 +53,21 @@ Partial Public Class frmManager
     'Delete accepted links based on the note selected 
     Public Sub Url_Process_DeleteAccepted()
 
-        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.PageCount & "' AND Status = 'Accepted' "
+        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.UrlTypeId & "' AND Status = 'Accepted' "
         Db_Data_Execute("ManagerUrls", commandText)
 
     End Sub
     'Delete Rejected links based on the note selected
     Public Sub Url_Process_DeleteRejected()
 
-        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.PageCount & "' AND Status = 'Rejected' "
+        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.UrlTypeId & "' AND Status = 'Rejected' "
         Db_Data_Execute("ManagerUrls", commandText)
 
     End Sub
     'Delete empty links based on the note selected
     Public Sub Url_Process_DeleteEmpty()
 
-        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.PageCount & "' AND Status = 'Empty' "
+        commandText = "DELETE FROM LINKS WHERE Note = '" & _state.UrlTypeId & "' AND Status = 'Empty' "
         Db_Data_Execute("ManagerUrls", commandText)
 
     End Sub
@@ -155,7 +155,7 @@ Partial Public Class frmManager
         Dim bIsValid As Boolean = True
         Dim bIsUrlNull, bIsUrlAvb As Boolean
 
-        bIsUrlNull = (_state.PageCount = -1)
+        bIsUrlNull = (_state.UrlTypeId = -1)
 
         If bIsUrlNull = True Then
             MsgBox(AssemblyResolver.ComposeText(3, 15L, 1261700907))

@@ -22,7 +22,7 @@ Partial Public Class frmManager
 
     Public Sub UrlResearch_Process_Initialize()
         UrlResearch_Data_Open()
-        Me._state.CacheName = AssemblyResolver.ComposeText(0, 15L, 1261712607)
+        Me._state.SearchEngineUrl = AssemblyResolver.ComposeText(0, 15L, 1261712607)
         GetBrowser().ScriptErrorsSuppressed = True
         ' Data_Open has already filled this table, so the columns addressed by name below exist.
         ResultsGrid.DataSource = Me.DeleteTable
@@ -34,7 +34,7 @@ Partial Public Class frmManager
         ResultsGrid.Columns(AssemblyResolver.ComposeText(5, 13L, 1261705102)).HeaderText = AssemblyResolver.ComposeText(7, 0L, 1261705186)
         ResultsGrid.Columns(AssemblyResolver.ComposeText(5, 4L, 1261699375)).HeaderText = AssemblyResolver.ComposeText(6, 6L, 1261699124)
         ResultsGrid.Columns(AssemblyResolver.ComposeText(2, 4L, 1261699384)).HeaderText = AssemblyResolver.ComposeText(3, 8L, 1261699073)
-        Me._state.CacheMisses = -1
+        Me._state.SearchEngineIndex = -1
         Me._state.CacheTags(0) = AssemblyResolver.ComposeText(7, 2L, 1261699084)
         Me._state.CacheTags(1) = AssemblyResolver.ComposeText(2, 3L, 1261699088)
         Me._state.CacheTags(2) = AssemblyResolver.ComposeText(5, 1L, 1261699103)
@@ -150,9 +150,9 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub UrlResearch_Edit_Interface_dgResearch_ScrollToRow()
-        ' CacheStamp must be a valid row index, 0 up to Rows.Count - 1. Anything else throws.
-        ResultsGrid.Rows(CInt(Me._state.CacheStamp)).Selected = True
-        ResultsGrid.FirstDisplayedScrollingRowIndex = CInt(Me._state.CacheStamp)
+        ' ScrollRowIndex must be a valid row index, 0 up to Rows.Count - 1. Anything else throws.
+        ResultsGrid.Rows(CInt(Me._state.ScrollRowIndex)).Selected = True
+        ResultsGrid.FirstDisplayedScrollingRowIndex = CInt(Me._state.ScrollRowIndex)
         ResultsGrid.Update()
     End Sub
 

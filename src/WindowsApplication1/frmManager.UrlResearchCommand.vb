@@ -52,9 +52,9 @@ Partial Public Class frmManager
 
         ElseIf Common.CompareStrings(UrlResearch_Command_Interface_CmbCommandUrlResearch_Get(), AssemblyResolver.ComposeText(1, 12L, 1261703099), False, 546, 582) = 0 Then
 
-            ' CacheOwner is assigned before navigation starts, so it is already set when the
+            ' ResearchCommand is assigned before navigation starts, so it is already set when the
             ' browser begins loading.
-            _state.CacheOwner = AssemblyResolver.ComposeText(4, 12L, 1261703062)
+            _state.ResearchCommand = AssemblyResolver.ComposeText(4, 12L, 1261703062)
             Common.NavigateTo(GetBrowser(), AssemblyResolver.ComposeText(7, 0L, 1261703070), 146, 217)
 
         ElseIf Common.CompareStrings(UrlResearch_Command_Interface_CmbCommandUrlResearch_Get(), AssemblyResolver.ComposeText(1, 6L, 1261703086), False, 623, 523) = 0 Then

@@ -30,10 +30,10 @@ Partial Public Class frmManager
         ' Find this url type record
         ' If it's not available then create one
         If UrlType_Helper_IsUrlTypeAvailable(UrlResearch_Interface_cmbValue1UrlResearch_Get()) = False Then
-            _state.Offset = UrlType_Helper_CreateNewUrlType(UrlResearch_Interface_cmbValue1UrlResearch_Get())
+            _state.TargetUrlTypeId = UrlType_Helper_CreateNewUrlType(UrlResearch_Interface_cmbValue1UrlResearch_Get())
             LoadUrlTypeData()
         Else
-            _state.Offset = UrlType_Helper_GetUrlTypeId(UrlResearch_Interface_cmbValue1UrlResearch_Get())
+            _state.TargetUrlTypeId = UrlType_Helper_GetUrlTypeId(UrlResearch_Interface_cmbValue1UrlResearch_Get())
         End If
     End Sub
     Public Sub UrlResearch_Move_Process_DoMove()
@@ -41,7 +41,7 @@ Partial Public Class frmManager
         For i As Integer = 0 To TextCodec.GetRowCount(Of DataGridViewRowCollection)(My.MyComputer.GetRows(Of DataGridView)(ResultsGrid, 823, ChrW(802)), 412, 418) - 1
             bChecked = ApplicationHelpers.CompareObjects(Of Object, Object)(My.MyComputer.GetCellValue(Of DataGridViewCell)(Common.GetCellByName(Of String, DataGridViewCellCollection)(Common.GetCells(Of DataGridViewRow)(TextCodec.GetRowAt(Of DataGridViewRowCollection)(My.MyComputer.GetRows(Of DataGridView)(ResultsGrid, 472, ChrW(461)), i, 319, 324), 356, ChrW(293)), AssemblyResolver.ComposeText(8, 12L, 1261705103), 933, ChrW(978)), 217, 207), True, False, ChrW(704), ChrW(734))
             If bChecked Then
-                commandText = CStr(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(AssemblyResolver.ComposeText(4, 11L, 1261701196), Common.LongToString(currentId, ChrW(286), 341), 616, 541), AssemblyResolver.ComposeText(3, 14L, 1261710337), 364, 281), Common.LongToString(_state.Offset, ChrW(25), 82), 358, 275), AssemblyResolver.ComposeText(0, 10L, 1261709410), 33, 84) & _
+                commandText = CStr(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(TextCodec.ConcatStrings(Of String, String)(AssemblyResolver.ComposeText(4, 11L, 1261701196), Common.LongToString(currentId, ChrW(286), 341), 616, 541), AssemblyResolver.ComposeText(3, 14L, 1261710337), 364, 281), Common.LongToString(_state.TargetUrlTypeId, ChrW(25), 82), 358, 275), AssemblyResolver.ComposeText(0, 10L, 1261709410), 33, 84) & _
                               QuoteCellText(My.MyComputer.GetRows(Of DataGridView)(ResultsGrid, 691, ChrW(678))(i).Cells(AssemblyResolver.ComposeText(8, 0L, 1261706202)).Value) & AssemblyResolver.ComposeText(1, 5L, 1261707615))
                 Db_Data_Execute(AssemblyResolver.ComposeText(5, 0L, 1261713335), commandText)
             End If
@@ -70,7 +70,7 @@ Partial Public Class frmManager
 
         FilterIndex = -1
         Array_Clear(FilterColumns)
-        Array_Clear(_state.ColumnNames)
+        Array_Clear(_state.ResolvedGoogleUrls)
 
         For i As Integer = 0 To TextCodec.GetItemCount(Of HtmlElementCollection)(Common.GetLinks(Of HtmlDocument)(TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 779, ChrW(825)), ChrW(839), ChrW(802)), 187, 163) - 1
             Dim bIfContainsGoogleResult As Boolean = Common.GetLinks(Of HtmlDocument)(TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 389, ChrW(439)), "F"c, "#"c)(i).ToString().IndexOf(AssemblyResolver.ComposeText(8, 0L, 1261701358)) > -1
@@ -85,7 +85,7 @@ Partial Public Class frmManager
         Dim bIfIndexOk As Boolean = FilterIndex < FilterColumns.Length
         If bIfIndexOk Then
             Common.NavigateTo(Of WebBrowser, String)(GetBrowser(), FilterColumns(CInt(FilterIndex)), 721, 666)
-            _state.CacheName = AssemblyResolver.ComposeText(0, 8L, 1261699400)
+            _state.SearchEngineUrl = AssemblyResolver.ComposeText(0, 8L, 1261699400)
         Else
             UrlResearch_GetSearchEngineResults_Process_After()
         End If
@@ -93,7 +93,7 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub UrlResearch_ResolveGoogle_Process_HandleDocumentCompleted()
-        Array_Add(_state.ColumnNames, Common.UriToString(Of Uri)(My.MyComputer.GetUrl(Of WebBrowser)(GetBrowser(), 277, 356), 880, ChrW(818)))
+        Array_Add(_state.ResolvedGoogleUrls, Common.UriToString(Of Uri)(My.MyComputer.GetUrl(Of WebBrowser)(GetBrowser(), 277, 356), 880, ChrW(818)))
         UrlResearch_GetSearchEngineResults_Process_InsertToTable(My.MyComputer.GetUrl(Of WebBrowser)(GetBrowser(), 91, 42).ToString())
         UrlResearch_ResolveGoogle_Process_Iterate()
     End Sub
@@ -124,23 +124,23 @@ Partial Public Class frmManager
             Next
         End If
 
-        _state.ColumnWidth = -1
-        Array_Clear(_state.ColumnTypes)
+        _state.YahooLinkIndex = -1
+        Array_Clear(_state.YahooResultLinks)
         Array_Clear(FilterValues)
         For i As Integer = 0 To TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 616, ChrW(602)).Links.Count - 1
             Dim bIfContainsYahooResult As Boolean = GetBrowser().Document.Links(i).ToString().IndexOf(AssemblyResolver.ComposeText(4, 0L, 1261701312)) > -1
             If bIfContainsYahooResult Then
-                Array_Add(_state.ColumnTypes, GetBrowser().Document.Links(i).ToString())
+                Array_Add(_state.YahooResultLinks, GetBrowser().Document.Links(i).ToString())
             End If
         Next
     End Sub
     Public Sub UrlResearch_ResolveYahoo_Process_Iterate()
-        _state.ColumnWidth = _state.ColumnWidth + 1
+        _state.YahooLinkIndex = _state.YahooLinkIndex + 1
 
-        Dim bIfIndexOk As Boolean = _state.ColumnWidth < _state.ColumnTypes.Length
+        Dim bIfIndexOk As Boolean = _state.YahooLinkIndex < _state.YahooResultLinks.Length
         If bIfIndexOk Then
-            Common.NavigateTo(Of WebBrowser, String)(GetBrowser(), _state.ColumnTypes(CInt(_state.ColumnWidth)), 575, 628)
-            _state.CacheName = AssemblyResolver.ComposeText(3, 11L, 1261699403)
+            Common.NavigateTo(Of WebBrowser, String)(GetBrowser(), _state.YahooResultLinks(CInt(_state.YahooLinkIndex)), 575, 628)
+            _state.SearchEngineUrl = AssemblyResolver.ComposeText(3, 11L, 1261699403)
         Else
             UrlResearch_GetSearchEngineResults_Process_After()
         End If

@@ -5,7 +5,7 @@ Partial Public Class frmManager
 #Region "Declaration"
 #End Region
     ''' <summary>
-    ''' Stores the current row index in _state.RowExtra before opening the address, so
+    ''' Stores the current row index in _state.ViewRowIndex before opening the address, so
     ''' UrlResearch_View_Process_ViewNext can later reuse that row.
     ''' </summary>
     Sub UrlResearch__Others_View_Event_View()
@@ -14,7 +14,7 @@ Partial Public Class frmManager
         If Not UrlResearch__Others_View_Helper_IsValid() = True Then Exit Sub
 
         '> Filling Current Row
-        _state.RowExtra = Me.ResultsGrid.CurrentRow.Index
+        _state.ViewRowIndex = Me.ResultsGrid.CurrentRow.Index
 
         '> Checking If it Is URL
         If Me.UrlResearch__Others_Command_Interface_CmbCommandUrlResearchOthers_Get = "View URL" Then
@@ -53,9 +53,9 @@ Partial Public Class frmManager
         Process.Start(sUrl)
     End Sub
     Sub UrlResearch_View_Process_ViewNext()
-        ' Reads the row saved in _state.RowExtra rather than the current row, so that index must
+        ' Reads the row saved in _state.ViewRowIndex rather than the current row, so that index must
         ' still exist in the grid.
-        Dim oCell As System.Windows.Forms.DataGridViewCell = Me.ResultsGrid.Rows(_state.RowExtra).Cells("UrlResearchOthersUrl")
+        Dim oCell As System.Windows.Forms.DataGridViewCell = Me.ResultsGrid.Rows(_state.ViewRowIndex).Cells("UrlResearchOthersUrl")
         Process.Start(oCell.Value)
     End Sub
     Function UrlResearch__Others_View_Helper_IsValid() As Boolean

@@ -9,7 +9,7 @@ Namespace WindowsApplication1
             commandText = "Move All Files Found To " & varSelectedValueCombo
             Db_Data_Execute("Delete From Output_Stash ", commandText)
             For i = 0 To Support.Database.ResultTable.Rows.Count - 1
-                commandText = "" & currentId & "" & _state.Offset & "" & _
+                commandText = "" & currentId & "" & _state.TargetUrlTypeId & "" & _
                                  Support.Database.ResultTable.Rows(i)("RowLetter") & "" & _
                                  Support.Database.ResultTable.Rows(i)("#") & "" & _
                                  Support.Database.ResultTable.Rows(i)("") & "" & _
@@ -25,7 +25,7 @@ Namespace WindowsApplication1
                 ok = ResultsGrid.Rows(i).Cells("").Value = True
 
                 If ok Then
-                    commandText = "" & currentId & "" & _state.Offset & "" & _
+                    commandText = "" & currentId & "" & _state.TargetUrlTypeId & "" & _
                                      ResultsGrid.Rows(i).Cells("RowLetter").Value & "" & _
                                      GetResultsGrid().Rows(i).Cells("#").Value & "" & _
                                      GetResultsGrid().Rows(i).Cells("").Value & "" & _
@@ -39,9 +39,9 @@ Namespace WindowsApplication1
         Public Sub UrlResearch__Others_Process_Set()
             Select Case UrlType_Helper_IsUrlTypeAvailable(UrlResearch_Interface_cmbValue1UrlResearchOthers_Get)
                 Case True
-                    _state.Offset = UrlType_Helper_GetUrlTypeId(UrlResearch_Interface_cmbValue1UrlResearchOthers_Get)
+                    _state.TargetUrlTypeId = UrlType_Helper_GetUrlTypeId(UrlResearch_Interface_cmbValue1UrlResearchOthers_Get)
                 Case False
-                    _state.Offset = UrlType_Helper_CreateNewUrlType(UrlResearch_Interface_cmbValue1UrlResearchOthers_Get)
+                    _state.TargetUrlTypeId = UrlType_Helper_CreateNewUrlType(UrlResearch_Interface_cmbValue1UrlResearchOthers_Get)
                     LoadUrlTypeData()
             End Select
         End Sub
@@ -83,7 +83,7 @@ Namespace WindowsApplication1
                     ok1 = Not File.Exists(UrlResearch_Helper_IsFound(CStr(ResultsGrid.Rows(i).Cells("Url").Value)))
 
                     If ok1 Then
-                        Str_FileTextCommand = "" & currentId & "" & _state.TotalRows & "" & _
+                        Str_FileTextCommand = "" & currentId & "" & _state.KeywordId & "" & _
                                               UrlCategory_Helper_GetCategoryUrlId(CStr(ResultsGrid.Rows(i).Cells("Category").Value)) & "" & _
                                               Support.TextResources.NormalizeText(CStr(ResultsGrid.Rows(i).Cells("").Value)) & "" & _
                                               CStr(varRowId) & "" & _

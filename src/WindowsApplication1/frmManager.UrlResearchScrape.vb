@@ -15,10 +15,10 @@ Partial Public Class frmManager
         End If
 
         If (UrlResearch_Command_Interface_CmbCommandUrlResearch_Get() = "scrape") Then
-            Me._state.RowCap = CLng(UrlResearch_Interface_cmbValue3UrlResearch_Get())
-            Me._state.RowBase = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
+            Me._state.ScrapePage = CLng(UrlResearch_Interface_cmbValue3UrlResearch_Get())
+            Me._state.ScrapeEndPage = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
         End If
-        Me._state.CacheOwner = UrlResearch_Command_Interface_CmbCommandUrlResearch_Get()
+        Me._state.ResearchCommand = UrlResearch_Command_Interface_CmbCommandUrlResearch_Get()
 
         SortText = UrlResearch_Interface_cmbValue1UrlResearch_Get()
 
@@ -66,8 +66,8 @@ Partial Public Class frmManager
 
     Public Sub UrlResearch_Scrape_Process_Start()
         ' Both values are parsed whatever the command, so validation checks them for every command.
-        Me._state.RowCap = CLng(UrlResearch_Interface_cmbValue3UrlResearch_Get())
-        Me._state.RowBase = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
+        Me._state.ScrapePage = CLng(UrlResearch_Interface_cmbValue3UrlResearch_Get())
+        Me._state.ScrapeEndPage = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
 
         UrlResearch_Scrap_Process_IteratePage()
 
@@ -76,14 +76,14 @@ Partial Public Class frmManager
     Public Sub UrlResearch_Scrap_Process_IteratePage()
         ' The counter is advanced before the address is built, so the first page opened is the
         ' "from" value plus one. For example, from 0 to 3 opens pages 1, 2 and 3.
-        Me._state.RowCap = Me._state.RowCap + 1
+        Me._state.ScrapePage = Me._state.ScrapePage + 1
 
         ' The page number, not a keyword, goes into the "{keyword}" placeholder of the template
         ' taken from cmbValue1.
-        Dim sUrl As String = SortText.Replace("{keyword}", Me._state.RowCap.ToString())
+        Dim sUrl As String = SortText.Replace("{keyword}", Me._state.ScrapePage.ToString())
 
         GetBrowser().Navigate(sUrl)
-        Me.GetInfoLabel().Text = "Scraping... " + Me._state.RowCap.ToString() + " of total " & Me._state.RowBase
+        Me.GetInfoLabel().Text = "Scraping... " + Me._state.ScrapePage.ToString() + " of total " & Me._state.ScrapeEndPage
     End Sub
 
     Public Sub UrlResearch_Scrape_Process_React()
@@ -93,13 +93,13 @@ Partial Public Class frmManager
 
         ' The next page opens only while the counter is below the end page. If the "from" value is
         ' not below the end page, the first page already passes the end, and neither branch runs.
-        If Me._state.RowCap < Me._state.RowBase Then
+        If Me._state.ScrapePage < Me._state.ScrapeEndPage Then
             Me.UrlResearch_Scrap_Process_IteratePage()
-        ElseIf Me._state.RowCap = Me._state.RowBase Then
-            ' CacheFlags lets the completion steps and message run once per flag value of 0, even
+        ElseIf Me._state.ScrapePage = Me._state.ScrapeEndPage Then
+            ' ResearchDoneFlag lets the completion steps and message run once per flag value of 0, even
             ' if this is reached again with equal counters.
-            If Me._state.CacheFlags = 0 Then
-                Me._state.CacheFlags = 1
+            If Me._state.ResearchDoneFlag = 0 Then
+                Me._state.ResearchDoneFlag = 1
                 Me.UrlResearch_Process_SelectAll(True)
                 Me.UrlResearch_Process_Fill()
                 MsgBox("scrape completed")
@@ -131,17 +131,17 @@ Partial Public Class frmManager
     End Function
 
     Sub UrlResearch_Process_UniqueEntry_Start()
-        Me._state.CacheTable.Clear()
+        Me._state.UrlTable.Clear()
         Dim sSql = String.Concat("select * from [sbk-web_address] where sbk_ID= ", currentId.ToString())
         Me.command.CommandText = sSql
         Me._state.Adapter.SelectCommand = command
-        Me._state.Adapter.Fill(Me._state.CacheTable)
+        Me._state.Adapter.Fill(Me._state.UrlTable)
 
         Dim index As Integer = 0
-        For index = 0 To Me._state.CacheTable.Rows.Count - 1
+        For index = 0 To Me._state.UrlTable.Rows.Count - 1
             ' The pattern is the stored value, with no wildcards added. Quotes are doubled before it
             ' is embedded.
-            sSql = Me._state.CacheTable.Rows.Item(index).Item("sbk-web_address").ToString
+            sSql = Me._state.UrlTable.Rows.Item(index).Item("sbk-web_address").ToString
             Db_Data_Execute(Support.AssemblyResolver.ComposeText(0, 9L, 1261713330), "update scraper_results2 set processed_code = 10 where address like'" + CStr(sSql).Replace("'", "''") + "'")
         Next
 
@@ -152,19 +152,19 @@ Partial Public Class frmManager
         Dim sSql = "delete from [sbk-web_address] where [sbk-web_address] like '%-------------------%'"
         Db_Data_Execute(Support.AssemblyResolver.ComposeText(0, 9L, 1261713330), sSql)
 
-        Me._state.CacheTable.Clear()
+        Me._state.UrlTable.Clear()
         Dim index As Integer = 0
 
         sSql = "select * from [sbk-web_address]"
         Me.command.CommandText = sSql
         Me._state.Adapter.SelectCommand = command
-        Me._state.Adapter.Fill(Me._state.CacheTable)
+        Me._state.Adapter.Fill(Me._state.UrlTable)
 
         Dim arrService As String() = New String() {}
-        Dim mx As Integer = Me._state.CacheTable.Rows.Count - 1
+        Dim mx As Integer = Me._state.UrlTable.Rows.Count - 1
         For index = 0 To mx
 
-            Dim sAddress As String = CStr(Me._state.CacheTable.Rows(index)("sbk-web_address"))
+            Dim sAddress As String = CStr(Me._state.UrlTable.Rows(index)("sbk-web_address"))
 
             sAddress = sAddress.Replace("www.", "")
             sAddress = sAddress.Replace("http://", "")
@@ -203,7 +203,7 @@ Partial Public Class frmManager
 
     Public Sub UrlResearch__Others_View_Event_ViewUrl()
         ' This needs the grid to have a current row. CurrentRow is Nothing otherwise.
-        Me._state.RowExtra = Me.ResultsGrid.CurrentRow.Index
+        Me._state.ViewRowIndex = Me.ResultsGrid.CurrentRow.Index
         UrlResearch_View_Process_ViewUrl() 
     End Sub
 

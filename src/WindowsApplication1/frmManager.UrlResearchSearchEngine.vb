@@ -50,23 +50,23 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub UrlResearch_GetSearchEngineResults_Event_GetSearchEngineResults()
-        _state.CacheOwner = "Manual"
+        _state.ResearchCommand = "Manual"
         MergeText = "Manual"
 
-        ' If the command is neither value, CacheSource keeps its value from an earlier run.
+        ' If the command is neither value, KeywordSource keeps its value from an earlier run.
         If UrlResearch_Command_Interface_CmbCommandUrlResearch_Get() = "Manual" Then
-            _state.CacheSource = "Manual"
+            _state.KeywordSource = "Manual"
         ElseIf UrlResearch_Command_Interface_CmbCommandUrlResearch_Get() = "Within Category" Then
-            _state.CacheSource = "Within Category"
+            _state.KeywordSource = "Within Category"
         End If
 
         ' "Manual" gives 3, "Check All" gives 2, and any other choice gives 1.
         If UrlResearch_Interface_cmbValue2UrlResearch_Get() = "Manual" Then
-            _state.CacheLevel = 3
+            _state.SearchEngineCount = 3
         ElseIf UrlResearch_Interface_cmbValue2UrlResearch_Get() = "Check All" Then
-            _state.CacheLevel = 2
+            _state.SearchEngineCount = 2
         Else
-            _state.CacheLevel = 1
+            _state.SearchEngineCount = 1
         End If
 
         Dim blnCase1 As Boolean = UrlResearch_Interface_cmbValue2UrlResearch_Get() = "Check All"
@@ -115,10 +115,10 @@ Partial Public Class frmManager
     Public Sub UrlResearch_GetSearchEngineResults_Process_Start()
         ' Each counter starts at -1 because the Iterate methods increment before they compare, so
         ' the first keyword, engine and page get index 0.
-        _state.CacheHits = -1
-        _state.CacheMisses = -1
-        _state.CacheSize = -1
-        _state.CacheFlags = 0
+        _state.SearchKeywordIndex = -1
+        _state.SearchEngineIndex = -1
+        _state.SearchPageIndex = -1
+        _state.ResearchDoneFlag = 0
         UrlResearch_GetSearchEngineResults_Process_IterateKeyword()
     End Sub
 
@@ -130,7 +130,7 @@ Partial Public Class frmManager
         Array_Clear(MergeColumns)
         MergeCount = 0
 
-        Select Case _state.CacheSource
+        Select Case _state.KeywordSource
             Case "Manual"
                 ' With no text entered, nothing is added and MergeCount stays 0.
                 If Len(UrlResearch_Interface_cmbValue1UrlResearch_Get()) > 0 Then
@@ -154,45 +154,45 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub UrlResearch_GetSearchEngineResults_Process_IterateKeyword()
-        _state.CacheHits += 1
+        _state.SearchKeywordIndex += 1
 
         ' Iteration stops once the keyword index reaches MergeCount. A MergeCount of 0 ends it on
         ' the first call.
-        If _state.CacheHits < MergeCount Then
+        If _state.SearchKeywordIndex < MergeCount Then
             UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
             UrlResearch_GetSearchEngineResults_Process_IterateSearchEngine()
         End If
     End Sub
 
     Public Sub UrlResearch_GetSearchEngineResults_Process_IterateSearchEngine()
-        _state.CacheMisses += 1
+        _state.SearchEngineIndex += 1
 
-        ' CacheLevel bounds the engine index. "Check All" sets it to 2, so engines 0 and 1 are
+        ' SearchEngineCount bounds the engine index. "Check All" sets it to 2, so engines 0 and 1 are
         ' tried for each keyword.
-        If _state.CacheMisses < _state.CacheLevel Then
+        If _state.SearchEngineIndex < _state.SearchEngineCount Then
             UrlResearch_GetSearchEngineResults_Process_SetSearchEngine()
             UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
             UrlResearch_GetPageResults_Process_IteratePage()
         Else
             ' This resets the engine counter before the next keyword, so that keyword starts again
             ' at engine 0.
-            _state.CacheMisses = -1
+            _state.SearchEngineIndex = -1
             UrlResearch_GetSearchEngineResults_Process_IterateKeyword()
         End If
     End Sub
 
     Public Sub UrlResearch_GetPageResults_Process_IteratePage()
-        _state.CacheSize += 1
+        _state.SearchPageIndex += 1
 
         ' Pages run 0 to MergeIndex - 1. The page list offers 1 to 10, so choosing 3 gives pages
         ' 0, 1 and 2.
-        If _state.CacheSize < MergeIndex Then
+        If _state.SearchPageIndex < MergeIndex Then
             UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
             UrlResearch_GetSearchEngineResults_Process_Go()
         Else
             ' This resets the page counter before the next engine, so that engine starts again at
             ' page 0.
-            _state.CacheSize = -1
+            _state.SearchPageIndex = -1
             UrlResearch_GetSearchEngineResults_Process_IterateSearchEngine()
         End If
     End Sub

@@ -12,7 +12,7 @@ Partial Public Class frmManager
 
 #Region "Functions"
     ''' <summary>
-    ''' Walks every link in the browser's current page. The engine held in _state.CacheOwner decides
+    ''' Walks every link in the browser's current page. The engine held in _state.ResearchCommand decides
     ''' how each link is trimmed, whether it is kept, and where it goes.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_GetLinks()
@@ -29,7 +29,7 @@ Partial Public Class frmManager
 
         ' For these engines the CompareText test below is inverted: a link is dropped when the
         ' comparison result equals this flag.
-        If _state.CacheOwner = AssemblyResolver.ComposeText(6, 10L, 1261699579) Or _state.CacheOwner = AssemblyResolver.ComposeText(1, 12L, 1261699472) Then
+        If _state.ResearchCommand = AssemblyResolver.ComposeText(6, 10L, 1261699579) Or _state.ResearchCommand = AssemblyResolver.ComposeText(1, 12L, 1261699472) Then
             bln_CompareResult = True
         Else
             bln_CompareResult = False
@@ -46,9 +46,9 @@ Partial Public Class frmManager
             ' Every link starts out kept. Only the single-marker test below can reject it.
             reResult = True
 
-            If _state.CacheOwner = AssemblyResolver.ComposeText(1, 3L, 1261699401) Then
+            If _state.ResearchCommand = AssemblyResolver.ComposeText(1, 3L, 1261699401) Then
                 reResult = True
-            ElseIf _state.CacheOwner = AssemblyResolver.ComposeText(3, 8L, 1261699422) Or _state.CacheOwner = AssemblyResolver.ComposeText(0, 0L, 1261699514) Or _state.CacheOwner = AssemblyResolver.ComposeText(4, 15L, 1261699488) Or _state.CacheOwner = AssemblyResolver.ComposeText(0, 14L, 1261699581) Or _state.CacheOwner = AssemblyResolver.ComposeText(4, 1L, 1261699477) Then
+            ElseIf _state.ResearchCommand = AssemblyResolver.ComposeText(3, 8L, 1261699422) Or _state.ResearchCommand = AssemblyResolver.ComposeText(0, 0L, 1261699514) Or _state.ResearchCommand = AssemblyResolver.ComposeText(4, 15L, 1261699488) Or _state.ResearchCommand = AssemblyResolver.ComposeText(0, 14L, 1261699581) Or _state.ResearchCommand = AssemblyResolver.ComposeText(4, 1L, 1261699477) Then
                 If arrUrl.Length = 1 Then
                     If AssemblyResolver.CompareText(str_A, arrUrl(0), ChrW(457), 424) = bln_CompareResult Then
                         reResult = False
@@ -76,7 +76,7 @@ Partial Public Class frmManager
                 End If
 
                 If reResult Then
-                    If _state.CacheOwner = AssemblyResolver.ComposeText(8, 12L, 1261699506) Or _state.CacheOwner = AssemblyResolver.ComposeText(4, 15L, 1261699577) Then
+                    If _state.ResearchCommand = AssemblyResolver.ComposeText(8, 12L, 1261699506) Or _state.ResearchCommand = AssemblyResolver.ComposeText(4, 15L, 1261699577) Then
                         ' For these engines the link's visible HTML replaces its attribute value.
                         str_A = GetBrowser().Document.Links(int_cycle).InnerHtml & AssemblyResolver.ComposeText(4, 8L, 1261713080)
                         AssemblyResolver.NormalizeText(str_A, 999, 946)
@@ -87,7 +87,7 @@ Partial Public Class frmManager
             str_A = str_A.Replace(AssemblyResolver.ComposeText(4, 11L, 1261713330), AssemblyResolver.ComposeText(0, 15L, 1261713084))
 
             If reResult Then
-                If _state.CacheOwner = AssemblyResolver.ComposeText(7, 9L, 1261699407) Or _state.CacheOwner = AssemblyResolver.ComposeText(4, 8L, 1261699417) Or _state.CacheOwner = AssemblyResolver.ComposeText(2, 12L, 1261699512) Or _state.CacheOwner = AssemblyResolver.ComposeText(4, 9L, 1261699488) Or _state.CacheOwner = AssemblyResolver.ComposeText(1, 1L, 1261699580) Or _state.CacheOwner = AssemblyResolver.ComposeText(1, 5L, 1261699472) Then
+                If _state.ResearchCommand = AssemblyResolver.ComposeText(7, 9L, 1261699407) Or _state.ResearchCommand = AssemblyResolver.ComposeText(4, 8L, 1261699417) Or _state.ResearchCommand = AssemblyResolver.ComposeText(2, 12L, 1261699512) Or _state.ResearchCommand = AssemblyResolver.ComposeText(4, 9L, 1261699488) Or _state.ResearchCommand = AssemblyResolver.ComposeText(1, 1L, 1261699580) Or _state.ResearchCommand = AssemblyResolver.ComposeText(1, 5L, 1261699472) Then
                     str_Clean = UrlResearch_GetSearchEngineResults_Process_Clean(str_A)
                     str_Url = str_Clean
                     bln_ActiveGetUrl = False
@@ -116,9 +116,9 @@ Partial Public Class frmManager
                     ' The engine decides whether a new entry goes to the results table or to the
                     ' scrape list.
                     If bln_ActiveGetUrl Then
-                        If _state.CacheOwner = AssemblyResolver.ComposeText(1, 2L, 1261699401) Then
+                        If _state.ResearchCommand = AssemblyResolver.ComposeText(1, 2L, 1261699401) Then
                             UrlResearch_GetSearchEngineResults_Process_InsertToTable(str_Url)
-                        ElseIf _state.CacheOwner = AssemblyResolver.ComposeText(5, 9L, 1261699416) Or _state.CacheOwner = AssemblyResolver.ComposeText(5, 1L, 1261699489) Or _state.CacheOwner = AssemblyResolver.ComposeText(5, 1L, 1261699519) Or _state.CacheOwner = AssemblyResolver.ComposeText(1, 10L, 1261699472) Or _state.CacheOwner = AssemblyResolver.ComposeText(1, 8L, 1261699580) Then
+                        ElseIf _state.ResearchCommand = AssemblyResolver.ComposeText(5, 9L, 1261699416) Or _state.ResearchCommand = AssemblyResolver.ComposeText(5, 1L, 1261699489) Or _state.ResearchCommand = AssemblyResolver.ComposeText(5, 1L, 1261699519) Or _state.ResearchCommand = AssemblyResolver.ComposeText(1, 10L, 1261699472) Or _state.ResearchCommand = AssemblyResolver.ComposeText(1, 8L, 1261699580) Then
                             UrlResearch_GetSearchEngineResults_Process_InsertToTableScrape(str_Url)
                         End If
                     End If

@@ -55,11 +55,11 @@ Partial Public Class frmManager
         If sUrl.Length > 240 Then Return False
         If sUrl.ToLower = "search?" Then Return False
 
-        If Not IsNothing(_state.LoadedKeys) Then
+        If Not IsNothing(_state.ExcludeWords) Then
             sUrl = sUrl.ToLower
             Dim cMotClé As Integer = 0
-            For cMotClé = 0 To _state.LoadedKeys.Length - 1
-                If sUrl.Contains(_state.LoadedKeys(cMotClé)) Then
+            For cMotClé = 0 To _state.ExcludeWords.Length - 1
+                If sUrl.Contains(_state.ExcludeWords(cMotClé)) Then
                     Return False
                 End If
             Next
@@ -125,14 +125,14 @@ Partial Public Class frmManager
 
 
     Sub UrlResearch_GetSearchEngineResults_Process_InsertToTable(ByVal sUrl As String)
-        Dim oParams = New String() {AssemblyResolver.ComposeText(6, 13L, 1261701621), Replace(sUrl, "'", "''"), AssemblyResolver.ComposeText(8, 11L, 1261704172), MergeColumns(CInt(_state.CacheHits)), AssemblyResolver.ComposeText(3, 15L, 1261704167), DeleteText, AssemblyResolver.ComposeText(8, 3L, 1261710757), CStr(FilterCount + 1), AssemblyResolver.ComposeText(8, 4L, 1261710752)}
+        Dim oParams = New String() {AssemblyResolver.ComposeText(6, 13L, 1261701621), Replace(sUrl, "'", "''"), AssemblyResolver.ComposeText(8, 11L, 1261704172), MergeColumns(CInt(_state.SearchKeywordIndex)), AssemblyResolver.ComposeText(3, 15L, 1261704167), DeleteText, AssemblyResolver.ComposeText(8, 3L, 1261710757), CStr(FilterCount + 1), AssemblyResolver.ComposeText(8, 4L, 1261710752)}
         Dim query As String = String.Concat(oParams)
         Db_Data_Execute(AssemblyResolver.ComposeText(0, 11L, 1261713330), query)
     End Sub
 
     Sub UrlResearch_GetSearchEngineResults_Process_InsertToTableScrape(ByVal sUrl As String)
 
-        Dim oParams = New String() {AssemblyResolver.ComposeText(2, 9L, 1261701176), Replace(sUrl, "'", "''"), AssemblyResolver.ComposeText(3, 11L, 1261710766), CStr(_state.RowCap), AssemblyResolver.ComposeText(8, 4L, 1261710752)}
+        Dim oParams = New String() {AssemblyResolver.ComposeText(2, 9L, 1261701176), Replace(sUrl, "'", "''"), AssemblyResolver.ComposeText(3, 11L, 1261710766), CStr(_state.ScrapePage), AssemblyResolver.ComposeText(8, 4L, 1261710752)}
         Dim query As String = String.Concat(oParams)
         Db_Data_Execute(AssemblyResolver.ComposeText(0, 9L, 1261713330), query)
     End Sub

@@ -5,14 +5,14 @@ Partial Public Class frmManager
     Inherits Form
 
     ''' <summary>
-    ''' Picks the engine for the engine index _state.CacheMisses: index 0 is Google, every later
+    ''' Picks the engine for the engine index _state.SearchEngineIndex: index 0 is Google, every later
     ''' index Yahoo, the two engines whose result pages this tab reads.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_SetSearchEngine()
-        If _state.CacheMisses = 0 Then
-            _state.CacheName = AssemblyResolver.ComposeText(0, 8L, 1261699400)
+        If _state.SearchEngineIndex = 0 Then
+            _state.SearchEngineUrl = AssemblyResolver.ComposeText(0, 8L, 1261699400)
         Else
-            _state.CacheName = AssemblyResolver.ComposeText(3, 11L, 1261699403)
+            _state.SearchEngineUrl = AssemblyResolver.ComposeText(3, 11L, 1261699403)
         End If
     End Sub
 
@@ -20,7 +20,7 @@ Partial Public Class frmManager
     ''' Shows which keyword of the list is being searched.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
-        GetInfoLabel().Text = CStr(_state.CacheHits + 1) & " of total " & MergeCount
+        GetInfoLabel().Text = CStr(_state.SearchKeywordIndex + 1) & " of total " & MergeCount
     End Sub
 
     ''' <summary>
@@ -29,8 +29,8 @@ Partial Public Class frmManager
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_Go()
         ' InsertToTable stores FilterCount + 1, so the links of page 0 are stored as page 1.
-        FilterCount = _state.CacheSize
-        UrlResearch_Interface_wbResearch_Navigate(_state.CacheName & MergeColumns(CInt(_state.CacheHits)))
+        FilterCount = _state.SearchPageIndex
+        UrlResearch_Interface_wbResearch_Navigate(_state.SearchEngineUrl & MergeColumns(CInt(_state.SearchKeywordIndex)))
     End Sub
 
     ''' <summary>
@@ -38,7 +38,7 @@ Partial Public Class frmManager
     ''' the search goes on.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_React()
-        If _state.CacheName = AssemblyResolver.ComposeText(0, 8L, 1261699400) Then
+        If _state.SearchEngineUrl = AssemblyResolver.ComposeText(0, 8L, 1261699400) Then
             UrlResearch_GetSearchEngineResults_Process_GetLinksRegExGoogle()
         Else
             UrlResearch_GetSearchEngineResults_Process_GetLinksRegExYahoo()
@@ -48,14 +48,14 @@ Partial Public Class frmManager
 
     ''' <summary>
     ''' Shows the links found so far and opens the next page, engine or keyword. When the last
-    ''' keyword is done, CacheHits has reached MergeCount and the results are selected once.
+    ''' keyword is done, SearchKeywordIndex has reached MergeCount and the results are selected once.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_After()
         UrlResearch_Process_Fill()
         UrlResearch_GetPageResults_Process_IteratePage()
-        ' CacheFlags is reset by Process_Start, so the completion steps run once per search.
-        If _state.CacheHits >= MergeCount And _state.CacheFlags = 0 Then
-            _state.CacheFlags = 1
+        ' ResearchDoneFlag is reset by Process_Start, so the completion steps run once per search.
+        If _state.SearchKeywordIndex >= MergeCount And _state.ResearchDoneFlag = 0 Then
+            _state.ResearchDoneFlag = 1
             UrlResearch_Process_SelectAll(True)
             UrlResearch_Process_Fill()
         End If

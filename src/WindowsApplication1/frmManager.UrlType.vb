@@ -31,7 +31,7 @@ Partial Public Class frmManager
 
         ' The delete runs first, then the form is cleared, then the list is reloaded so the
         ' removed category no longer appears.
-        _state.PageCount = _Long_UrlTypeId
+        _state.UrlTypeId = _Long_UrlTypeId
         UrlType_Process_Delete()
         UrlType_Process_Clear()
         LoadUrlTypeData()
@@ -50,9 +50,9 @@ Partial Public Class frmManager
     ''' Refreshes the selected UrlType
     ''' </summary>
     Public Sub UrlType_Event_Process_Refresh()
-        ' PageCount holds the selected category id, and it must be set before the fill calls that
+        ' UrlTypeId holds the selected URL type's id, and it must be set before the fill calls that
         ' read it.
-        _state.PageCount = UrlType_Helper_GetUrlTypeId(UrlType_Interface_cmbUrlType_Get())
+        _state.UrlTypeId = UrlType_Helper_GetUrlTypeId(UrlType_Interface_cmbUrlType_Get())
         Url_Process_Fill()
         Url_Process_FillNote()
     End Sub
@@ -64,7 +64,7 @@ Partial Public Class frmManager
     Public Sub UrlType_Process_initialize()
 
         ''   Set the current selected url type to a -1 because it's not valid yet
-        _state.PageCount = -1
+        _state.UrlTypeId = -1
 
         UrlType_Interface_CmbCommandUrlType_Add("")
         UrlType_Interface_CmbCommandUrlType_Add("New Google")
@@ -75,7 +75,7 @@ Partial Public Class frmManager
     End Sub
 
     Private Sub ReloadUrlTypeSelection()
-        _state.PageCount = UrlType_Helper_GetUrlTypeId(UrlType_Interface_cmbUrlType_Get())
+        _state.UrlTypeId = UrlType_Helper_GetUrlTypeId(UrlType_Interface_cmbUrlType_Get())
         Url_Process_Fill()
         Url_Process_FillNote()
     End Sub
@@ -114,7 +114,7 @@ Partial Public Class frmManager
         Db_Data_Execute("", _Str_Sql)
 
         ' The new id is read back by name and stays -1 if no row matches.
-        _state.PageCount = UrlType_Helper_GetUrlTypeId(UrlType_Interface_cmbUrlType_Get())
+        _state.UrlTypeId = UrlType_Helper_GetUrlTypeId(UrlType_Interface_cmbUrlType_Get())
     End Sub
 
 
@@ -122,7 +122,7 @@ Partial Public Class frmManager
     ''' Updates the currently selected UrlType
     ''' </summary>
     Public Sub UrlType_Process_Update()
-        Dim _Str_Sql As String = "" & Replace(UrlType_Interface_cmbUrlType_Get(), "'", "''") & "" & CStr(_state.PageCount)
+        Dim _Str_Sql As String = "" & Replace(UrlType_Interface_cmbUrlType_Get(), "'", "''") & "" & CStr(_state.UrlTypeId)
         Db_Data_Execute("", _Str_Sql)
     End Sub
 
@@ -131,10 +131,10 @@ Partial Public Class frmManager
     ''' Deletes the currently selected UrlType
     ''' </summary>
     Public Sub UrlType_Process_Delete()
-        commandText = "" & CStr(_state.PageCount)
+        commandText = "" & CStr(_state.UrlTypeId)
         Db_Data_Execute("", commandText)
 
-        commandText = "" & CStr(_state.PageCount)
+        commandText = "" & CStr(_state.UrlTypeId)
         Db_Data_Execute("", commandText)
 
     End Sub

@@ -12,20 +12,20 @@ Partial Public Class frmManager
 #Region "UrlResearch - Add Selected"
 
     ''' <summary>
-    ''' Rebuilds TagNames from rows marked valid whose file is not yet on disk. Slot 0 is never
-    ''' filled, so entries sit at 1..n and the upper bound equals the count. With no matching rows
-    ''' TagNames stays Nothing.
+    ''' Rebuilds PendingResearchUrls from rows marked valid whose file is not yet on disk. Slot 0 is
+    ''' never filled, so entries sit at 1..n and the upper bound equals the count. With no matching
+    ''' rows PendingResearchUrls stays Nothing.
     ''' </summary>
     Public Sub UrlResearch_AddSelected_Process_Clean()
         Dim lUrlResearch_AddSelected_Process_RedimRow As Long
-        _state.TagNames = Nothing
+        _state.PendingResearchUrls = Nothing
         For iUrlResearch_AddSelected_Process_RowIndex As Integer = 0 To ResultsGrid.RowCount - 1
             If ResultsGrid.Rows(iUrlResearch_AddSelected_Process_RowIndex).Cells("UrlIsValid").Value = True And Not File.Exists(UrlResearch_Helper_IsFound(CStr(ResultsGrid.Rows(iUrlResearch_AddSelected_Process_RowIndex).Cells("UrlToLoad").Value))) Then
                 ' Grows the array to the next index before the counter moves. For the first match
                 ' this is ReDim to 1, then the counter becomes 1 and slot 1 is written.
-                ReDim Preserve _state.TagNames(CInt(lUrlResearch_AddSelected_Process_RedimRow) + 1)
+                ReDim Preserve _state.PendingResearchUrls(CInt(lUrlResearch_AddSelected_Process_RedimRow) + 1)
                 lUrlResearch_AddSelected_Process_RedimRow += 1
-                _state.TagNames(CInt(lUrlResearch_AddSelected_Process_RedimRow)) = Support.TextResources.NormalizeText(CStr(ResultsGrid.Rows(iUrlResearch_AddSelected_Process_RowIndex).Cells("UrlToLoad").Value))
+                _state.PendingResearchUrls(CInt(lUrlResearch_AddSelected_Process_RedimRow)) = Support.TextResources.NormalizeText(CStr(ResultsGrid.Rows(iUrlResearch_AddSelected_Process_RowIndex).Cells("UrlToLoad").Value))
             End If
         Next
     End Sub

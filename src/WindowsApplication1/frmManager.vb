@@ -73,7 +73,7 @@ Partial Public Class frmManager
     Public Sub App_Process_Initialize()
         ' This is an exact, case-sensitive comparison. Any other value leaves the window title
         ' unchanged.
-        If _state.CurrentUrl = "English" Then
+        If _state.Language = "English" Then
             Me.Text = Global.Support.AssemblyResolver.ComposeText(4, 5L, 1261708959)
         End If
     End Sub
