@@ -9,9 +9,9 @@ Partial Public Class frmManager
     Private WithEvents fillButton As System.Windows.Forms.Button
     Private DetailTab As System.Windows.Forms.TabPage
 
-    Private CurrentIndex As Integer
-    Private CurrentCommandText As String
-    Private CurrentRowCount As Long
+    Private BookmarkOnFlag As Integer
+    Private SavedCountryName As String
+    Private SavedCategoryId As Long
     Private countryTable As DataTable
     Private currentId As Long
     Private commandText As String
@@ -23,12 +23,12 @@ Partial Public Class frmManager
 #Region "Initialize"
     Public Sub Bookmark_Process_Initialize()
         Bookmark_Process_Fill()
-        ' Fill must run first because it loads CurrentIndex, BookmarkCountryId and CurrentRowCount. The
-        ' saved selection is restored only when the switch reads 1.
-        If Me.CurrentIndex = 1 Then
+        ' Fill must run first because it loads BookmarkOnFlag, BookmarkCountryId and SavedCategoryId.
+        ' The saved selection is restored only when the switch reads 1.
+        If Me.BookmarkOnFlag = 1 Then
             If Me._state.BookmarkCountryId > -1 Then
                 Me._state.CountryId = Me._state.BookmarkCountryId
-                Me.CurrentCommandText = Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId)
+                Me.SavedCountryName = Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId)
                 ' GoToCountry sets CountryRow before Country_Process_Fill reads the row at that
                 ' index.
                 Country_Process_GoToCountry(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId))
@@ -37,10 +37,10 @@ Partial Public Class frmManager
                 Me._state.CountryRow = 0
             End If
 
-            If Me.CurrentRowCount > -1 Then
-                Me._state.BookmarkCategoryName = Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount)
+            If Me.SavedCategoryId > -1 Then
+                Me._state.BookmarkCategoryName = Category_Helper_GetCategoryNameFromId(Me.SavedCategoryId)
                 Me._state.CountryId = Me._state.BookmarkCountryId
-                Category_Process_GoToCategory(Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount))
+                Category_Process_GoToCategory(Category_Helper_GetCategoryNameFromId(Me.SavedCategoryId))
                 Category_Process_Fill()
             Else
                 Me._state.CategoryRow = 0
@@ -59,17 +59,17 @@ Partial Public Class frmManager
 
         Me.commandText = AssemblyResolver.ComposeText(7, 4L, 1261709046)
         Db_Data_Execute(AssemblyResolver.ComposeText(0, 9L, 1261713303), Me.commandText)
-        ' When the query returns no row, CurrentIndex keeps its previous value and the check box
+        ' When the query returns no row, BookmarkOnFlag keeps its previous value and the check box
         ' is not touched.
         If Database.ResultTable.Rows.Count > 0 Then
             If Not IsDBNull(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(4, 14L, 1261715163))) Then
-                Me.CurrentIndex = CInt(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(4, 5L, 1261715163)))
+                Me.BookmarkOnFlag = CInt(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(4, 5L, 1261715163)))
             Else
                 ' A null value counts as off. CBool turns 0 into False and any other number into
                 ' True.
-                Me.CurrentIndex = 0
+                Me.BookmarkOnFlag = 0
             End If
-            Bookmark_Interface_chkOn_Fill(CBool(Me.CurrentIndex))
+            Bookmark_Interface_chkOn_Fill(CBool(Me.BookmarkOnFlag))
         End If
 
         Me.commandText = AssemblyResolver.ComposeText(7, 0L, 1261708545)
@@ -88,15 +88,15 @@ Partial Public Class frmManager
         Db_Data_Execute(AssemblyResolver.ComposeText(5, 9L, 1261713298), Me.commandText)
         If Database.ResultTable.Rows.Count > 0 Then
             If Not IsDBNull(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(8, 10L, 1261715159))) Then
-                Me.CurrentRowCount = CLng(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(8, 13L, 1261715159)))
+                Me.SavedCategoryId = CLng(Database.ResultTable.Rows(0).Item(AssemblyResolver.ComposeText(8, 13L, 1261715159)))
             Else
                 ' -1 marks "no saved category", which the check in Bookmark_Process_Initialize
                 ' relies on.
-                Me.CurrentRowCount = -1
+                Me.SavedCategoryId = -1
             End If
         End If
 
-        Bookmark_Interface_lblCurrentCategory_Fill(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId) & AssemblyResolver.ComposeText(8, 14L, 1261708779) & Category_Helper_GetCategoryNameFromId(Me.CurrentRowCount))
+        Bookmark_Interface_lblCurrentCategory_Fill(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId) & AssemblyResolver.ComposeText(8, 14L, 1261708779) & Category_Helper_GetCategoryNameFromId(Me.SavedCategoryId))
 
         Me.commandText = AssemblyResolver.ComposeText(8, 14L, 1261708773)
         Db_Data_Execute(AssemblyResolver.ComposeText(4, 4L, 1261713299), Me.commandText)
@@ -105,8 +105,8 @@ Partial Public Class frmManager
         End If
 
         Country_Interface_CmbCountry_Fill(Country_Helper_GetCountryNameFromId(Me._state.BookmarkCountryId))
-        ' This yields -1 if CurrentCommandText names no known country.
-        Me._state.CountryId = Country_Helper_GetCountryId(Me.CurrentCommandText)
+        ' This yields -1 if SavedCountryName names no known country.
+        Me._state.CountryId = Country_Helper_GetCountryId(Me.SavedCountryName)
 
         Country_Process_Fill()
 
@@ -133,7 +133,7 @@ Partial Public Class frmManager
         Dim sViewMode As String
         Dim sSQL As String
         ' 1 is the compact view, which Bookmark_Process_Initialize restores at load.
-        sViewMode = If(SortKey = strMINI, "1", "0")
+        sViewMode = If(ViewMode = strMINI, "1", "0")
 
         sSQL = AssemblyResolver.ComposeText(4, 0L, 1261708350) & sViewMode & AssemblyResolver.ComposeText(3, 12L, 1261708361)
         Db_Data_Execute(AssemblyResolver.ComposeText(1, 9L, 1261713336), sSQL)

@@ -8,8 +8,8 @@ Partial Public Class frmManager
     Private SelectText As String
     Private command As SqliteCommand
     Private categoryTable As DataTable
-    Private InsertCount As Long
-    Private InsertText As String
+    Private CategoryCount As Long
+    Private CategoryQueryText As String
 
 #Region ""
     Sub Category_Process_FillOpt()
@@ -271,13 +271,13 @@ Final:
 
         ' The query text is kept so Category_Data_Requery can run it again; Open must run before
         ' Requery.
-        InsertText = "SELECT * FROM [CATEGORY] WHERE " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.CountryId
+        CategoryQueryText = "SELECT * FROM [CATEGORY] WHERE " & Me._state.CONST_CAT_FLD_SOFTWARE & " = " & Me._state.CountryId
 
         With Me
 
             command.Connection = Database.Connection
 
-            command.CommandText = InsertText
+            command.CommandText = CategoryQueryText
 
             ._state.Adapter.SelectCommand = command
 
@@ -306,7 +306,7 @@ Final:
 
             command.Connection = Database.Connection
 
-            command.CommandText = InsertText
+            command.CommandText = CategoryQueryText
 
             ._state.Adapter.SelectCommand = command
             ._state.Adapter.SelectCommand.ExecuteNonQuery()
@@ -377,7 +377,7 @@ Final:
     End Sub
     Sub Category_Data_GetRecordCount()
 
-        InsertCount = categoryTable.Rows.Count
+        CategoryCount = categoryTable.Rows.Count
 
     End Sub
 

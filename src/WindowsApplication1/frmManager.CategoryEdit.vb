@@ -78,9 +78,9 @@ Partial Public Class frmManager
         bDataAvailable = categoryTable.Rows.Count > 0
 
         If bDataAvailable Then
-            ' CategoryRow counts from zero, so CategoryRow 0 with InsertCount 12 shows the prefix
+            ' CategoryRow counts from zero, so CategoryRow 0 with CategoryCount 12 shows the prefix
             ' followed by "1/12".
-            GetDetailLabel3().Text = AssemblyResolver.ComposeText(6, 9L, 1261710997) & CStr(_state.CategoryRow + 1) & "/" & CStr(InsertCount)
+            GetDetailLabel3().Text = AssemblyResolver.ComposeText(6, 9L, 1261710997) & CStr(_state.CategoryRow + 1) & "/" & CStr(CategoryCount)
         Else
             GetDetailLabel3().Text = "0/0"
         End If

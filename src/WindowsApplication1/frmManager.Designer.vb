@@ -61,8 +61,8 @@ Partial Class frmManager
         SelectAdapter = New Mono.Data.Sqlite.SqliteDataAdapter
         countryTable = New DataTable
         categoryTable = New DataTable
-        DeleteTable = New DataTable
-        StagingTable = New DataTable
+        ResearchTable = New DataTable
+        ExcludeTable = New DataTable
         ReportTable = New DataTable
         ReportResultTable = New DataTable
     End Sub

@@ -118,11 +118,11 @@ Partial Public Class frmManager
 		addTable = Database.ResultTable.Copy()
 		For iAddIncrement = 0 To addTable.Rows.Count - 1
 			'Obtain each record from the temporary record set table variable
-			sSqlCommand = AssemblyResolver.ComposeText(1, 14L, 1261706423) & GroupCount & AssemblyResolver.ComposeText(0, 12L, 1261709410) & _
+			sSqlCommand = AssemblyResolver.ComposeText(1, 14L, 1261706423) & TargetCategoryId & AssemblyResolver.ComposeText(0, 12L, 1261709410) & _
 			 addTable.Rows(iAddIncrement)(AssemblyResolver.ComposeText(5, 8L, 1261706404)) & AssemblyResolver.ComposeText(8, 0L, 1261707606)
 			Db_Data_Execute(AssemblyResolver.ComposeText(6, 14L, 1261713332), sSqlCommand)
 
-			sSqlCommand = AssemblyResolver.ComposeText(3, 13L, 1261710416) & GroupCount & AssemblyResolver.ComposeText(8, 0L, 1261728004) & _
+			sSqlCommand = AssemblyResolver.ComposeText(3, 13L, 1261710416) & TargetCategoryId & AssemblyResolver.ComposeText(8, 0L, 1261728004) & _
 			 AssemblyResolver.ComposeText(3, 6L, 1261728023) & addTable.Rows(iAddIncrement)(AssemblyResolver.ComposeText(0, 1L, 1261706401)) & _
 			 AssemblyResolver.ComposeText(6, 4L, 1261713328)
 			Db_Data_Execute(AssemblyResolver.ComposeText(3, 9L, 1261713300), sSqlCommand)
@@ -143,16 +143,16 @@ Partial Public Class frmManager
 			' searchTable is a copy for the same reason: each existence check inside this loop
 			' replaces Database.ResultTable.
 			For iSearchIncrement = 0 To searchTable.Rows.Count - 1
-				sSqlCommand = AssemblyResolver.ComposeText(1, 15L, 1261704510) & GroupCount & AssemblyResolver.ComposeText(4, 15L, 1261728008) & _
+				sSqlCommand = AssemblyResolver.ComposeText(1, 15L, 1261704510) & TargetCategoryId & AssemblyResolver.ComposeText(4, 15L, 1261728008) & _
 				 AssemblyResolver.ComposeText(8, 8L, 1261728094) & searchTable.Rows(iSearchIncrement)(AssemblyResolver.ComposeText(6, 11L, 1261705101)) & _
 				 AssemblyResolver.ComposeText(7, 7L, 1261713329)
 				Db_Data_Execute(AssemblyResolver.ComposeText(3, 9L, 1261713300), sSqlCommand)
 
 				' The insert runs only when the check returned no rows, so a reference already
-				' linked to GroupCount is not added a second time.
+				' linked to TargetCategoryId is not added a second time.
 				bAddRecordCount = (Database.ResultTable.Rows.Count = 0)
 				If bAddRecordCount Then
-					sSqlCommand = AssemblyResolver.ComposeText(2, 0L, 1261728165) & GroupCount & AssemblyResolver.ComposeText(8, 0L, 1261710346) & _
+					sSqlCommand = AssemblyResolver.ComposeText(2, 0L, 1261728165) & TargetCategoryId & AssemblyResolver.ComposeText(8, 0L, 1261710346) & _
 					 iFunctionSearchID & AssemblyResolver.ComposeText(3, 8L, 1261709409) & _
 					 searchTable.Rows(iSearchIncrement)(AssemblyResolver.ComposeText(2, 14L, 1261705097)) & AssemblyResolver.ComposeText(8, 7L, 1261707606)
 					Db_Data_Execute(AssemblyResolver.ComposeText(6, 0L, 1261713332), sSqlCommand)
@@ -169,9 +169,9 @@ Partial Public Class frmManager
 
 	Public Function Common_Move_Helper_IsValid() As Boolean
 		Dim bReturn As Boolean = True
-		' A GroupCount of -1 means no group is selected yet; callers get False after the user is
+		' A TargetCategoryId of -1 means no group is selected yet; callers get False after the user is
 		' warned.
-		Dim bGroupCountUnset As Boolean = (GroupCount = -1)
+		Dim bGroupCountUnset As Boolean = (TargetCategoryId = -1)
 		If bGroupCountUnset = True Then
 			MsgBox("Please Wait for the Input Value to Import an Existing Record From The Databases with Function Selection Box Before Adding a Function to the Named Collection Function_Name", _
 			 MsgBoxStyle.OkOnly, Nothing)

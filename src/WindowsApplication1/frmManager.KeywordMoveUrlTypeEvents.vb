@@ -2,7 +2,7 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits Form
 
-    Private UpdateCount As Long
+    Private MoveKeywordTypeId As Long
 
 
     'KEYWORD_ALL
@@ -67,7 +67,7 @@ Partial Public Class frmManager
 
         If KeywordType_Helper_IsKeywordTypeAvailable(Keyword_Others_Interface_cmbValue1KeywordMain_Get()) = False Then KeywordType_Helper_CreateNewKeywordType(Keyword_Others_Interface_cmbValue1KeywordMain_Get())
 
-        UpdateCount = Keyword_Helper_GetKeywordTypeId(Keyword_Others_Interface_cmbValue1KeywordMain_Get())
+        MoveKeywordTypeId = Keyword_Helper_GetKeywordTypeId(Keyword_Others_Interface_cmbValue1KeywordMain_Get())
 
 
     End Sub
@@ -95,7 +95,7 @@ Partial Public Class frmManager
                     lValue2Id = 0
                 End If
 
-                commandText = "" & currentId & "" & UpdateCount & _
+                commandText = "" & currentId & "" & MoveKeywordTypeId & _
                 "" & Replace(GetGridView().Rows(iX).Cells("").Value & "", "'", "''") & _
                 "" & Replace(GetGridView().Rows(iX).Cells("").Value & "", "'", "''") & _
                 "" & Replace(GetGridView().Rows(iX).Cells("").Value & "", "'", "''") & _

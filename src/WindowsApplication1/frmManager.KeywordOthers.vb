@@ -9,7 +9,7 @@ Partial Public Class frmManager
 
 #Region " Class Variables "
 
-    Private SortColumns As String()
+    Private OutputLines As String()
 
 #End Region
 
@@ -243,7 +243,7 @@ Keyword_Others_Process_LabelNote_01:
 
     Public Sub Keyword_Others_Output_Event_Output()
         Keyword_Others_Output_Process_Output()
-        OutputInput_Process_Fill(SortColumns)
+        OutputInput_Process_Fill(OutputLines)
         GetMainTabs().SelectTab(AssemblyResolver.ComposeText(8, 3L, 1261713944))
 
     End Sub

@@ -2,8 +2,8 @@ Imports System.Net.Mail
 Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
-    Dim SortCount As Long
-    Dim SortIndex As Long
+    Dim OutputLineCount As Long
+    Dim BadListId As Long
     Sub OutputInput_Process_FillValue()
         Dim TmpValue As IConvertible
         Dim TmpCounter, TmpLimit As Integer
@@ -36,16 +36,16 @@ Partial Public Class frmManager
         End If
     End Sub
     Sub OutputInput_Data_Clear()
-        SortColumns = Nothing
-        SortCount = 0
+        OutputLines = Nothing
+        OutputLineCount = 0
     End Sub
     Sub OutputInput_Data_Add(ByVal sInput As String) 'Add data to collection
-        ' Grows the array by one slot per call and keeps earlier entries, so SortCount is both the
+        ' Grows the array by one slot per call and keeps earlier entries, so OutputLineCount is both the
         ' next free index and the number of entries. After a clear, the first add creates a
-        ' one-element array. After three adds, the upper bound is 2 and SortCount is 3.
-        ReDim Preserve SortColumns(SortCount)
-        SortColumns(SortCount) = sInput
-        SortCount += 1
+        ' one-element array. After three adds, the upper bound is 2 and OutputLineCount is 3.
+        ReDim Preserve OutputLines(OutputLineCount)
+        OutputLines(OutputLineCount) = sInput
+        OutputLineCount += 1
     End Sub
     Sub OutputInput_Interface_txtOutputInput_Fill(ByVal sValue As String)
         GetValueTextBox.Text = sValue
@@ -123,7 +123,7 @@ Partial Public Class frmManager
         ' The input lines are replaced before the type checks below, so they are refreshed even
         ' when the save stops at the empty-type check.
         OutputInputImport_Process_GetInput()
-        GroupCount = currentId
+        TargetCategoryId = currentId
         ' An empty type name stops the save here, before any type is created or any import stage
         ' runs.
         TmpBoolean3 = Len(OutputInput_Interface_cmbKeywordUrlType_Get()) = 0
@@ -178,7 +178,7 @@ Partial Public Class frmManager
         OutputInput_Interface_txtOutputInput_Fill("Validated.")
     End Sub
     Sub OutputInputImport_Process_Initialize()
-        SortIndex = OutputInputImport_Helper_GetGeneralBadListId()
+        BadListId = OutputInputImport_Helper_GetGeneralBadListId()
     End Sub
     Sub OutputInputImport_Process_Start()
         Dim TmpBoolean As Boolean

@@ -7,8 +7,8 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
-    Private GroupColumns() As String
-    Private GroupValues() As String
+    Private GoodUrls() As String
+    Private NewUrls() As String
 
     ''' <summary>
     ''' Rebuilds CleanInputItems from InputItems and skips blank or whitespace-only entries. Returns
@@ -51,16 +51,16 @@ Partial Public Class frmManager
         Dim bResult As Boolean
         Dim bActive As Boolean
         bResult = True
-        Array_Clear(GroupColumns)
+        Array_Clear(GoodUrls)
         For i = 0 To _state.CleanInputItems.Length - 1
             ' Expects CleanInputItems filled by GetRootUrlList; if it is Nothing, reading Length throws.
             bActive = OutputInputImport_Helper_IsInBadList(_state.CleanInputItems(i)) = False
             If bActive = True Then
-                Array_Add(GroupColumns, _state.CleanInputItems(i))
+                Array_Add(GoodUrls, _state.CleanInputItems(i))
             End If
         Next
 
-        If IsNothing(GroupColumns) = True Then
+        If IsNothing(GoodUrls) = True Then
             bResult = False
             MsgBox("No Indexed Urls")
             Return bResult
@@ -74,19 +74,19 @@ Partial Public Class frmManager
         Dim bActive As Boolean
         Dim lCount As Long
         bResult = True
-        SortColumns = Nothing
+        OutputLines = Nothing
         lCount = 0
 
-        Array_Clear(GroupValues)
+        Array_Clear(NewUrls)
         For i = 0 To _state.CleanInputItems.Length - 1
             bActive = OutputInputImport_Helper_IsAvailable(Trim(_state.CleanInputItems(i))) = False
 
             If bActive = True Then
-                Array_Add(GroupValues, _state.CleanInputItems(i))
+                Array_Add(NewUrls, _state.CleanInputItems(i))
             End If
         Next
 
-        If IsNothing(GroupValues) = True Then
+        If IsNothing(NewUrls) = True Then
             bResult = False
             MsgBox("No New Urls")
             Return bResult
@@ -100,13 +100,13 @@ Partial Public Class frmManager
         Dim aDistinct As IEnumerable(Of String)
         bResult = True
         ' With no new entries this returns True and leaves UniqueNewItems as it was.
-        If IsNothing(GroupValues) = True Then
+        If IsNothing(NewUrls) = True Then
             Return bResult
         End If
         Array_Clear(_state.UniqueNewItems)
         ' Distinct keeps the first occurrence of each value in input order and compares
         ' case-sensitively, so "A" and "a" both survive.
-        aDistinct = GroupValues.Distinct()
+        aDistinct = NewUrls.Distinct()
         _state.UniqueNewItems = aDistinct.ToArray()
         If IsNothing(_state.UniqueNewItems) = True Then
             bResult = False
@@ -169,8 +169,8 @@ Partial Public Class frmManager
 
         bResult = False
 
-        ' Quotes are doubled the same way; SortIndex picks which bad list is checked.
-        sSQL = Us_Sql_IS_URL_IN_BADLIST & Replace(sUrl, "'", "''") & Us_Sql_IS_URL_IN_BADLIST_LIST_ID & CStr(SortIndex)
+        ' Quotes are doubled the same way; BadListId picks which bad list is checked.
+        sSQL = Us_Sql_IS_URL_IN_BADLIST & Replace(sUrl, "'", "''") & Us_Sql_IS_URL_IN_BADLIST_LIST_ID & CStr(BadListId)
         Db_Data_Execute(Us_Sql_SELECT_COUNT_FROM, sSQL)
         bResultDb = Global.Support.Database.ResultTable.Rows.Count > 0
 
@@ -199,18 +199,18 @@ Partial Public Class frmManager
             If bActive = True Then
                 bActiveString = _state.Language = "New"
                 If bActiveString = True Then
-                    sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetKeywordTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                    sSQL = "+)'" & CStr(TargetCategoryId) & ";,'" & CStr(_state.TargetKeywordTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                 Else
-                    sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetKeywordTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                    sSQL = "+)'" & CStr(TargetCategoryId) & ";,'" & CStr(_state.TargetKeywordTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                 End If
             Else
                 bActiveString = OutputInput_Interface_cmbInputType_Get() = "Urls"
                 If bActiveString = True Then
                     bActive = _state.Language = "New"
                     If bActive = True Then
-                        sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetUrlTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                        sSQL = "+)'" & CStr(TargetCategoryId) & ";,'" & CStr(_state.TargetUrlTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                     Else
-                        sSQL = "+)'" & CStr(GroupCount) & ";,'" & CStr(_state.TargetUrlTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
+                        sSQL = "+)'" & CStr(TargetCategoryId) & ";,'" & CStr(_state.TargetUrlTypeId) & ";,'" & Replace(asArray(i), "'", "''") & ";,'"
                     End If
                 End If
             End If

@@ -2,8 +2,8 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits Form
 
-    Private IsReportReady As Boolean
-    Private StagingTable As DataTable
+    Private IsExcludeListEnabled As Boolean
+    Private ExcludeTable As DataTable
 
 #Region "Control"
 
@@ -237,7 +237,7 @@ Partial Public Class frmManager
 
 
         'set the table into the datagridview!
-        GetEntryGrid().DataSource = StagingTable
+        GetEntryGrid().DataSource = ExcludeTable
 
         SettingList__Exclude_Process_Fill()
         GetFooterLabel2().Visible = True
@@ -266,25 +266,25 @@ Partial Public Class frmManager
     Public Sub SettingList__Exclude_Process_Fill()
 
         'Get from Table
-        IsReportReady = False
-        ' IsReportReady is cleared before the query, so it stays False when nothing comes back.
+        IsExcludeListEnabled = False
+        ' IsExcludeListEnabled is cleared before the query, so it stays False when nothing comes back.
         commandText = cVacant
         Db_Data_Execute(cExecuteQuery, commandText)
 
         'divide response
         If Support.Database.ResultTable.Rows.Count > 0 Then
 
-            ' CBool on a DBNull would throw, so a null flag leaves IsReportReady False and the
+            ' CBool on a DBNull would throw, so a null flag leaves IsExcludeListEnabled False and the
             ' checkbox keeps its previous state.
             If Not IsDBNull(Support.Database.ResultTable.Rows(0)(cSQLFlag_Enabled)) Then
                 'Enabled
-                IsReportReady = CBool(Support.Database.ResultTable.Rows(0)(cSQLFlag_Enabled))
+                IsExcludeListEnabled = CBool(Support.Database.ResultTable.Rows(0)(cSQLFlag_Enabled))
 
                 '-----------------
                 'Interface Map
                 '-----------------
                 'Enabled
-                SettingList_Interface_chkOnSettingList_Fill(IsReportReady)
+                SettingList_Interface_chkOnSettingList_Fill(IsExcludeListEnabled)
             End If
 
             ' The grid and the record count are only refreshed when the query returns rows. On an

@@ -6,13 +6,13 @@ Partial Public Class frmManager
 
     ''' <summary>
     ''' Rebuilds the exclusion words that UrlResearch_GetSearchEngineResults_Process_IsValid checks.
-    ''' While the exclusion list is off (IsReportReady False) the array stays Nothing.
+    ''' While the exclusion list is off (IsExcludeListEnabled False) the array stays Nothing.
     ''' </summary>
     Public Sub SettingOption__Exclude_Process_FillArray()
         Array_Clear(_state.ExcludeWords)
-        If IsReportReady Then
-            For i As Integer = 0 To StagingTable.Rows.Count - 1
-                Array_Add(_state.ExcludeWords, Convert.ToString(StagingTable.Rows(i)(cExclude)))
+        If IsExcludeListEnabled Then
+            For i As Integer = 0 To ExcludeTable.Rows.Count - 1
+                Array_Add(_state.ExcludeWords, Convert.ToString(ExcludeTable.Rows(i)(cExclude)))
             Next
         End If
     End Sub
@@ -51,13 +51,13 @@ Partial Public Class frmManager
     End Sub
 
     ''' <summary>
-    ''' Fills StagingTable, the table SettingList__Exclude_Process_SetUp binds to the grid.
+    ''' Fills ExcludeTable, the table SettingList__Exclude_Process_SetUp binds to the grid.
     ''' </summary>
     Public Sub SettingOption__Exclude_Data_Open()
-        StagingTable.Clear()
+        ExcludeTable.Clear()
         command.CommandText = "SELECT * FROM " & cSQLFlag_Excludes
         _state.Adapter.SelectCommand = command
-        _state.Adapter.Fill(StagingTable)
+        _state.Adapter.Fill(ExcludeTable)
     End Sub
 
     Public Function SettingList__Exclude_Helper_IsValid() As Boolean

@@ -103,7 +103,7 @@ Partial Public Class frmManager
         command.Parameters.AddWithValue("URL", Url_Interface_txtUrl_Get())
         command.Parameters.AddWithValue("Note", Url_Interface_cmbNote_Get())
         command.Parameters.AddWithValue("Status", Url_Interface_CmbStatusUrl_Get())
-        command.Parameters.AddWithValue("URL_ID", UpdateRowIndex)
+        command.Parameters.AddWithValue("URL_ID", CurrentUrlId)
         Db_Data_Execute("ManagerUrls", "UPDATE LINKS SET URL = ?, Note = ?, Status = ? WHERE URL_ID = ?")
         command.Parameters.Clear()
     End Sub

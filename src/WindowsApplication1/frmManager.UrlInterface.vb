@@ -6,7 +6,7 @@ Partial Public Class frmManager
 
 #Region "Url variable and properties"
 
-    Dim IsDirty As Boolean
+    Dim IsUrlOrderOn As Boolean
 
 #End Region
 
@@ -22,7 +22,7 @@ Partial Public Class frmManager
         sql = Support.AssemblyResolver.ComposeText(4, 1L, 1261700942) & currentId & Support.AssemblyResolver.ComposeText(6, 4L, 1261705883) & _state.UrlTypeId
         '--------------------------------------------
 
-        If IsDirty Then
+        If IsUrlOrderOn Then
             ' Each branch reads the selector again. The first match wins, and a selection that
             ' matches nothing leaves the base query unchanged.
             If Url_Others_Order_Interface_CmbCommandUrlOthers_Get() = Support.AssemblyResolver.ComposeText(2, 0L, 1261701052) Then
@@ -288,11 +288,11 @@ Partial Public Class frmManager
 
         Url_Process_Fill()
 
-        ' DeleteCount is used as a row index. This guard keeps it in range, e.g. DeleteCount 5
+        ' UrlGridRowIndex is used as a row index. This guard keeps it in range, e.g. UrlGridRowIndex 5
         ' needs at least 6 rows.
-        If GetResultsGrid().Rows.Count > DeleteCount Then
-            GetResultsGrid().Rows.Item(CInt(DeleteCount)).Selected = True
-            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(DeleteCount)
+        If GetResultsGrid().Rows.Count > UrlGridRowIndex Then
+            GetResultsGrid().Rows.Item(CInt(UrlGridRowIndex)).Selected = True
+            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(UrlGridRowIndex)
         End If
 
         Url_Process_FillNote()

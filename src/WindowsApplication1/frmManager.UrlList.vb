@@ -131,13 +131,13 @@ Partial Public Class frmManager
             Url_Process_Delete("Keep")
         End If
         Url_Process_Fill()
-        ' DeleteCount is the row index to reselect after the grid refills. The check keeps it in
-        ' range, for example 5 rows and DeleteCount 5 selects nothing. It also keeps the value
+        ' UrlGridRowIndex is the row index to reselect after the grid refills. The check keeps it in
+        ' range, for example 5 rows and UrlGridRowIndex 5 selects nothing. It also keeps the value
         ' small enough for CInt.
-        rowExists = GetResultsGrid().Rows.Count > DeleteCount
+        rowExists = GetResultsGrid().Rows.Count > UrlGridRowIndex
         If rowExists Then
-            GetResultsGrid().Rows(CInt(DeleteCount)).Selected = True
-            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(DeleteCount)
+            GetResultsGrid().Rows(CInt(UrlGridRowIndex)).Selected = True
+            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(UrlGridRowIndex)
         End If
         ' Runs after the reselection, whether or not a row was selected.
         Url_Process_FillFromGrid()
@@ -146,10 +146,10 @@ Partial Public Class frmManager
         Dim rowExists As Boolean
         Url_Process_DeleteAccepted()
         Url_Process_Fill()
-        rowExists = GetResultsGrid().Rows.Count > DeleteCount
+        rowExists = GetResultsGrid().Rows.Count > UrlGridRowIndex
         If rowExists Then
-            GetResultsGrid().Rows(CInt(DeleteCount)).Selected = True
-            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(DeleteCount)
+            GetResultsGrid().Rows(CInt(UrlGridRowIndex)).Selected = True
+            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(UrlGridRowIndex)
         End If
         Url_Process_FillFromGrid()
     End Sub
@@ -157,10 +157,10 @@ Partial Public Class frmManager
         Dim rowExists As Boolean
         Url_Process_DeleteRejected()
         Url_Process_Fill()
-        rowExists = GetResultsGrid().Rows.Count > DeleteCount
+        rowExists = GetResultsGrid().Rows.Count > UrlGridRowIndex
         If rowExists Then
-            GetResultsGrid().Rows(CInt(DeleteCount)).Selected = True
-            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(DeleteCount)
+            GetResultsGrid().Rows(CInt(UrlGridRowIndex)).Selected = True
+            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(UrlGridRowIndex)
         End If
         Url_Process_FillFromGrid()
     End Sub
@@ -168,10 +168,10 @@ Partial Public Class frmManager
         Dim rowExists As Boolean
         Url_Process_DeleteEmpty()
         Url_Process_Fill()
-        rowExists = GetResultsGrid().Rows.Count > DeleteCount
+        rowExists = GetResultsGrid().Rows.Count > UrlGridRowIndex
         If rowExists Then
-            GetResultsGrid().Rows(CInt(DeleteCount)).Selected = True
-            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(DeleteCount)
+            GetResultsGrid().Rows(CInt(UrlGridRowIndex)).Selected = True
+            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(UrlGridRowIndex)
         End If
         Url_Process_FillFromGrid()
     End Sub
@@ -182,9 +182,9 @@ Partial Public Class frmManager
     Public Sub Url_Process_CurrentPositionAtTop()
         Dim hasPosition As Boolean
         ' Here -1 means there is no stored position, so the grid is not scrolled.
-        hasPosition = DeleteCount > -1
+        hasPosition = UrlGridRowIndex > -1
         If hasPosition Then
-            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(DeleteCount)
+            GetResultsGrid().FirstDisplayedScrollingRowIndex = CInt(UrlGridRowIndex)
         End If
     End Sub
     ''' <summary>

@@ -49,10 +49,10 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub Url_Others_Order_Event_Order()
-        ' IsDirty is True only while this fill runs.
-        IsDirty = True
+        ' IsUrlOrderOn is True only while this fill runs.
+        IsUrlOrderOn = True
         Url_Process_Fill()
-        IsDirty = False
+        IsUrlOrderOn = False
     End Sub
 
     Public Sub Url_Others_Order_Process_Initialize()
@@ -155,7 +155,7 @@ Partial Public Class frmManager
 
     Public Sub Url_Others_Output_Event_Output()
         Url_Others_Output_Process_Output()
-        OutputInput_Process_Fill(SortColumns)
+        OutputInput_Process_Fill(OutputLines)
         GetMainTabs().SelectTab("TabOutput")
     End Sub
 

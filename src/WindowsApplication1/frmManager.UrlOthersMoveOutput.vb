@@ -6,7 +6,7 @@ Partial Public Class frmManager
 
     Private enabledCheckBox2 As System.Windows.Forms.CheckBox
 
-    Private GroupCount As Long
+    Private TargetCategoryId As Long
 
     Public Sub Url_Others_Move_Process_Move()
 
@@ -103,7 +103,7 @@ Partial Public Class frmManager
         ' ***********************************************************
         ' get urls
 
-        v = Common.ReplaceText(AssemblyResolver.ComposeText(1, 11L, 1261706268), CStr(GroupCount), AssemblyResolver.ComposeText(3, 10L, 1261706325), 208, 238)
+        v = Common.ReplaceText(AssemblyResolver.ComposeText(1, 11L, 1261706268), CStr(TargetCategoryId), AssemblyResolver.ComposeText(3, 10L, 1261706325), 208, 238)
         Db_Data_Execute(1, v)
 
         ' ***********************************************************
@@ -182,7 +182,7 @@ Partial Public Class frmManager
 
         Dim x As Boolean
 
-        DeleteCount = GetResultsGrid().CurrentRow.Index
+        UrlGridRowIndex = GetResultsGrid().CurrentRow.Index
 
         x = GetResultsGrid().CurrentCell.ColumnIndex = 3
 

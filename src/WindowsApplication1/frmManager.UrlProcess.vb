@@ -4,7 +4,7 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
-    Private UpdateRowIndex As Int64
+    Private CurrentUrlId As Int64
 
     ''' <summary>
     ''' Updates the selected items based on user request
@@ -202,7 +202,7 @@ Partial Public Class frmManager
             Return
         End If
 
-        UpdateRowIndex = CLng(GetResultsGrid().CurrentRow.Cells(0).Value)
+        CurrentUrlId = CLng(GetResultsGrid().CurrentRow.Cells(0).Value)
 
     End Sub
 

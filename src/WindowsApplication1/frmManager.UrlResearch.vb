@@ -5,7 +5,7 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
-    Private DeleteTable As DataTable
+    Private ResearchTable As DataTable
     Private MergeText As String
 
     Private Sub OnNavigateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbortButton.Click
@@ -25,7 +25,7 @@ Partial Public Class frmManager
         Me._state.SearchEngineUrl = AssemblyResolver.ComposeText(0, 15L, 1261712607)
         GetBrowser().ScriptErrorsSuppressed = True
         ' Data_Open has already filled this table, so the columns addressed by name below exist.
-        ResultsGrid.DataSource = Me.DeleteTable
+        ResultsGrid.DataSource = Me.ResearchTable
         ResultsGrid.Columns(AssemblyResolver.ComposeText(4, 10L, 1261699111)).Visible = False
         ResultsGrid.Columns(AssemblyResolver.ComposeText(6, 12L, 1261706196)).Width = 300
         ResultsGrid.Columns(AssemblyResolver.ComposeText(2, 9L, 1261705097)).Width = 200
@@ -70,8 +70,8 @@ Partial Public Class frmManager
         Dim sFilter As String = Nothing
         ' A new table replaces the old one, so columns and rows from an earlier query never carry
         ' over into this fill.
-        Me.DeleteTable.Dispose()
-        Me.DeleteTable = New DataTable
+        Me.ResearchTable.Dispose()
+        Me.ResearchTable = New DataTable
         sFilter = AssemblyResolver.ComposeText(4, 14L, 1261699175)
         If (Me.MergeText = AssemblyResolver.ComposeText(5, 13L, 1261699405)) Then
             ' Doubling single quotes keeps the search text inside its quoted literal in the SQL
@@ -89,13 +89,13 @@ Partial Public Class frmManager
         ElseIf (UrlResearch_Interface_cmbListBy_Get() = AssemblyResolver.ComposeText(0, 8L, 1261699074)) Then
             sFilter = (sFilter & AssemblyResolver.ComposeText(3, 13L, 1261699212))
         End If
-        Me.DeleteTable.Clear()
+        Me.ResearchTable.Clear()
         Me.command.CommandText = sFilter
         Me._state.Adapter.SelectCommand = Me.command
         Me._state.Adapter.SelectCommand.ExecuteNonQuery()
-        Me._state.Adapter.Fill(Me.DeleteTable)
+        Me._state.Adapter.Fill(Me.ResearchTable)
         ' The grid is rebound here because it still points at the table disposed above.
-        ResultsGrid.DataSource = Me.DeleteTable
+        ResultsGrid.DataSource = Me.ResearchTable
         UrlResearch_Edit_Interface_dgResearch_Fill()
         UrlResearch_RecordCount_lblResearch_Fill()
     End Sub
@@ -133,12 +133,12 @@ Partial Public Class frmManager
         Dim sSql As Object
         ' Clearing drops existing rows, but the column set stays, so Fill must return columns
         ' compatible with it.
-        Me.DeleteTable.Clear()
+        Me.ResearchTable.Clear()
         sSql = AssemblyResolver.ComposeText(0, 12L, 1261702947)
         Me.command.CommandText = sSql
         Me._state.Adapter.SelectCommand = Me.command
         Me._state.Adapter.SelectCommand.ExecuteNonQuery()
-        Me._state.Adapter.Fill(Me.DeleteTable)
+        Me._state.Adapter.Fill(Me.ResearchTable)
     End Sub
 
     Public Sub UrlResearch_Interface_wbResearch_Navigate(ByVal sUrl As String)
@@ -158,7 +158,7 @@ Partial Public Class frmManager
 
     Public Sub UrlResearch_RecordCount_lblResearch_Fill()
         ' The count comes from the bound table, not from the grid rows.
-        GetTitleLabel2().Text = (Me.DeleteTable.Rows.Count & AssemblyResolver.ComposeText(8, 14L, 1261704396))
+        GetTitleLabel2().Text = (Me.ResearchTable.Rows.Count & AssemblyResolver.ComposeText(8, 14L, 1261704396))
     End Sub
 
     Private Sub OnCategorySelectChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TargetCombo.SelectedIndexChanged

@@ -4,14 +4,14 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits Form
 
-    Private FilterColumns() As String
-    Private FilterIndex As Long
+    Private GoogleResultLinks() As String
+    Private GoogleResultLinkIndex As Long
     Private FilterValues() As String
 
     Public Sub UrlResearch_Move_Process_FillUrlType()
         UrlResearch_Interface_cmbValue2UrlResearch_Clear()
 
-        Dim sql As String = Common.ReplaceText(Of String, String, String)(AssemblyResolver.ComposeText(2, 8L, 1261706271), Common.LongToString(GroupCount, ChrW(780), 839), AssemblyResolver.ComposeText(1, 10L, 1261706327), 596, 618)
+        Dim sql As String = Common.ReplaceText(Of String, String, String)(AssemblyResolver.ComposeText(2, 8L, 1261706271), Common.LongToString(TargetCategoryId, ChrW(780), 839), AssemblyResolver.ComposeText(1, 10L, 1261706327), 596, 618)
 
         Db_Data_Execute(AssemblyResolver.ComposeText(4, 13L, 1261713299), sql)
         For i As Integer = 0 To AssemblyResolver.GetCount(Of DataRowCollection)(Common.GetRows(Of DataTable)(Database.ResultTable, ChrW(8), 114), ChrW(357), 286) - 1
@@ -68,23 +68,23 @@ Partial Public Class frmManager
             Next
         End If
 
-        FilterIndex = -1
-        Array_Clear(FilterColumns)
+        GoogleResultLinkIndex = -1
+        Array_Clear(GoogleResultLinks)
         Array_Clear(_state.ResolvedGoogleUrls)
 
         For i As Integer = 0 To TextCodec.GetItemCount(Of HtmlElementCollection)(Common.GetLinks(Of HtmlDocument)(TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 779, ChrW(825)), ChrW(839), ChrW(802)), 187, 163) - 1
             Dim bIfContainsGoogleResult As Boolean = Common.GetLinks(Of HtmlDocument)(TextCodec.GetHtmlDocument(Of WebBrowser)(GetBrowser(), 389, ChrW(439)), "F"c, "#"c)(i).ToString().IndexOf(AssemblyResolver.ComposeText(8, 0L, 1261701358)) > -1
             If bIfContainsGoogleResult Then
-                Array_Add(FilterColumns, GetBrowser().Document.Links(i).ToString())
+                Array_Add(GoogleResultLinks, GetBrowser().Document.Links(i).ToString())
             End If
         Next
     End Sub
     Public Sub UrlResearch_ResolveGoogle_Process_Iterate()
-        FilterIndex = FilterIndex + 1
+        GoogleResultLinkIndex = GoogleResultLinkIndex + 1
 
-        Dim bIfIndexOk As Boolean = FilterIndex < FilterColumns.Length
+        Dim bIfIndexOk As Boolean = GoogleResultLinkIndex < GoogleResultLinks.Length
         If bIfIndexOk Then
-            Common.NavigateTo(Of WebBrowser, String)(GetBrowser(), FilterColumns(CInt(FilterIndex)), 721, 666)
+            Common.NavigateTo(Of WebBrowser, String)(GetBrowser(), GoogleResultLinks(CInt(GoogleResultLinkIndex)), 721, 666)
             _state.SearchEngineUrl = AssemblyResolver.ComposeText(0, 8L, 1261699400)
         Else
             UrlResearch_GetSearchEngineResults_Process_After()

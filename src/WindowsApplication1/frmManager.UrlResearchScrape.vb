@@ -7,7 +7,7 @@ Partial Public Class frmManager
 
 #End Region
 
-    Private SortText As String
+    Private ScrapeUrlTemplate As String
 
     Public Sub UrlResearch_Scrape_Event_Scrape()
         If (Me.UrlResearch_Scrape_Helper_IsValid() = False) Then
@@ -20,7 +20,7 @@ Partial Public Class frmManager
         End If
         Me._state.ResearchCommand = UrlResearch_Command_Interface_CmbCommandUrlResearch_Get()
 
-        SortText = UrlResearch_Interface_cmbValue1UrlResearch_Get()
+        ScrapeUrlTemplate = UrlResearch_Interface_cmbValue1UrlResearch_Get()
 
         Me.UrlResearch_GetSearchEngineResults_Process_EmptyTable()
         Me.UrlResearch_Process_Fill()
@@ -80,7 +80,7 @@ Partial Public Class frmManager
 
         ' The page number, not a keyword, goes into the "{keyword}" placeholder of the template
         ' taken from cmbValue1.
-        Dim sUrl As String = SortText.Replace("{keyword}", Me._state.ScrapePage.ToString())
+        Dim sUrl As String = ScrapeUrlTemplate.Replace("{keyword}", Me._state.ScrapePage.ToString())
 
         GetBrowser().Navigate(sUrl)
         Me.GetInfoLabel().Text = "Scraping... " + Me._state.ScrapePage.ToString() + " of total " & Me._state.ScrapeEndPage

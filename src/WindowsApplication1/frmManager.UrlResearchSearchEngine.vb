@@ -2,13 +2,13 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits Form
 
-    Dim DeleteText As String
+    Dim SearchResultTag As String
 
-    Dim MergeCount As Long
+    Dim SearchKeywordCount As Long
 
-    Dim MergeIndex As Long
+    Dim SearchPageCount As Long
 
-    Dim MergeColumns() As String
+    Dim SearchKeywords() As String
 
     Public Sub UrlResearch_GetSearchEngineResults_Event_HandleCategorySelect()
         Dim strKeyword As String
@@ -73,17 +73,17 @@ Partial Public Class frmManager
         Dim blnCase2 As Boolean = UrlResearch_Interface_cmbValue2UrlResearch_Get() = "All"
         Dim blnCase3 As Boolean = UrlResearch_Interface_cmbValue2UrlResearch_Get() = "Check First"
 
-        ' If "Manual" is selected, none of these branches runs, and DeleteText keeps its earlier
+        ' If "Manual" is selected, none of these branches runs, and SearchResultTag keeps its earlier
         ' value.
         If blnCase1 Or blnCase2 Or blnCase3 Then
-            DeleteText = _state.CacheTags(0)
+            SearchResultTag = _state.CacheTags(0)
         ElseIf UrlResearch_Interface_cmbValue2UrlResearch_Get() = "Uncompleted" Then
-            DeleteText = _state.CacheTags(1)
+            SearchResultTag = _state.CacheTags(1)
         ElseIf UrlResearch_Interface_cmbValue2UrlResearch_Get() = "Expired" Then
-            DeleteText = _state.CacheTags(2)
+            SearchResultTag = _state.CacheTags(2)
         End If
 
-        MergeIndex = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
+        SearchPageCount = CLng(UrlResearch_Interface_cmbValue4UrlResearch_Get())
         ' Earlier results are deleted before the keyword list is built, so they are gone even when
         ' the list then turns out empty.
         UrlResearch_GetSearchEngineResults_Process_EmptyTable()
@@ -92,9 +92,9 @@ Partial Public Class frmManager
 
         ' Both the empty and the missing list end here before Process_Start, so the counters are
         ' not reset and no search runs.
-        If IsNothing(MergeColumns) Then
+        If IsNothing(SearchKeywords) Then
             MsgBox("No keyword list is available.", MsgBoxStyle.OkOnly)
-        ElseIf MergeColumns.Length = 0 Then
+        ElseIf SearchKeywords.Length = 0 Then
             MsgBox("No keywords were found.", MsgBoxStyle.OkOnly)
         Else
             UrlResearch_GetSearchEngineResults_Process_Start()
@@ -127,15 +127,15 @@ Partial Public Class frmManager
 
         Dim strSQL As String
 
-        Array_Clear(MergeColumns)
-        MergeCount = 0
+        Array_Clear(SearchKeywords)
+        SearchKeywordCount = 0
 
         Select Case _state.KeywordSource
             Case "Manual"
-                ' With no text entered, nothing is added and MergeCount stays 0.
+                ' With no text entered, nothing is added and SearchKeywordCount stays 0.
                 If Len(UrlResearch_Interface_cmbValue1UrlResearch_Get()) > 0 Then
-                    Array_Add(MergeColumns, UrlResearch_Interface_cmbValue1UrlResearch_Get())
-                    MergeCount = 1
+                    Array_Add(SearchKeywords, UrlResearch_Interface_cmbValue1UrlResearch_Get())
+                    SearchKeywordCount = 1
                 End If
             Case "Within Category"
                 lngKeywordTypeID = KeywordType_Helper_GetKeywordTypeIdFromKeywordType(UrlResearch_Interface_cmbValue1UrlResearch_Get())
@@ -145,8 +145,8 @@ Partial Public Class frmManager
                 If Global.Support.Database.ResultTable.Rows.Count > 0 Then
                     For intKeywordIndex As Integer = 0 To Global.Support.Database.ResultTable.Rows.Count - 1
                         If Not IsDBNull(Global.Support.Database.ResultTable.Rows(intKeywordIndex)("Keyword")) Then
-                            Array_Add(MergeColumns, CStr(Global.Support.Database.ResultTable.Rows.Item(intKeywordIndex)("Keyword")))
-                            MergeCount += 1
+                            Array_Add(SearchKeywords, CStr(Global.Support.Database.ResultTable.Rows.Item(intKeywordIndex)("Keyword")))
+                            SearchKeywordCount += 1
                         End If
                     Next
                 End If
@@ -156,9 +156,9 @@ Partial Public Class frmManager
     Public Sub UrlResearch_GetSearchEngineResults_Process_IterateKeyword()
         _state.SearchKeywordIndex += 1
 
-        ' Iteration stops once the keyword index reaches MergeCount. A MergeCount of 0 ends it on
-        ' the first call.
-        If _state.SearchKeywordIndex < MergeCount Then
+        ' Iteration stops once the keyword index reaches SearchKeywordCount. A SearchKeywordCount of 0
+        ' ends it on the first call.
+        If _state.SearchKeywordIndex < SearchKeywordCount Then
             UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
             UrlResearch_GetSearchEngineResults_Process_IterateSearchEngine()
         End If
@@ -184,9 +184,9 @@ Partial Public Class frmManager
     Public Sub UrlResearch_GetPageResults_Process_IteratePage()
         _state.SearchPageIndex += 1
 
-        ' Pages run 0 to MergeIndex - 1. The page list offers 1 to 10, so choosing 3 gives pages
+        ' Pages run 0 to SearchPageCount - 1. The page list offers 1 to 10, so choosing 3 gives pages
         ' 0, 1 and 2.
-        If _state.SearchPageIndex < MergeIndex Then
+        If _state.SearchPageIndex < SearchPageCount Then
             UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
             UrlResearch_GetSearchEngineResults_Process_Go()
         Else

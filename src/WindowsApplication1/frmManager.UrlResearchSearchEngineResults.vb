@@ -5,7 +5,7 @@ Namespace WindowsApplication1
 Partial Public Class frmManager
     Inherits Form
 
-    Private FilterCount As Long
+    Private LinksPageIndex As Long
 
 #Region "UrlResearch_GetSearchEngineResults_Process_GetLinksRegEx"
 
@@ -125,7 +125,7 @@ Partial Public Class frmManager
 
 
     Sub UrlResearch_GetSearchEngineResults_Process_InsertToTable(ByVal sUrl As String)
-        Dim oParams = New String() {AssemblyResolver.ComposeText(6, 13L, 1261701621), Replace(sUrl, "'", "''"), AssemblyResolver.ComposeText(8, 11L, 1261704172), MergeColumns(CInt(_state.SearchKeywordIndex)), AssemblyResolver.ComposeText(3, 15L, 1261704167), DeleteText, AssemblyResolver.ComposeText(8, 3L, 1261710757), CStr(FilterCount + 1), AssemblyResolver.ComposeText(8, 4L, 1261710752)}
+        Dim oParams = New String() {AssemblyResolver.ComposeText(6, 13L, 1261701621), Replace(sUrl, "'", "''"), AssemblyResolver.ComposeText(8, 11L, 1261704172), SearchKeywords(CInt(_state.SearchKeywordIndex)), AssemblyResolver.ComposeText(3, 15L, 1261704167), SearchResultTag, AssemblyResolver.ComposeText(8, 3L, 1261710757), CStr(LinksPageIndex + 1), AssemblyResolver.ComposeText(8, 4L, 1261710752)}
         Dim query As String = String.Concat(oParams)
         Db_Data_Execute(AssemblyResolver.ComposeText(0, 11L, 1261713330), query)
     End Sub
@@ -180,7 +180,7 @@ Partial Public Class frmManager
 
 #Region "UrlResearch_Move_Event_HandleCategorySelect"
     Sub UrlResearch_Move_Event_HandleCategorySelect()
-        GroupCount = Category_Helper_GetCategoryIdFromName(UrlResearch_Interface_cmbValue1UrlResearch_Get())
+        TargetCategoryId = Category_Helper_GetCategoryIdFromName(UrlResearch_Interface_cmbValue1UrlResearch_Get())
 
         UrlResearch_Move_Process_FillUrlType()
     End Sub

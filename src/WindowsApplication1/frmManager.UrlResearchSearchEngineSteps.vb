@@ -20,7 +20,7 @@ Partial Public Class frmManager
     ''' Shows which keyword of the list is being searched.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_UpdateProgress()
-        GetInfoLabel().Text = CStr(_state.SearchKeywordIndex + 1) & " of total " & MergeCount
+        GetInfoLabel().Text = CStr(_state.SearchKeywordIndex + 1) & " of total " & SearchKeywordCount
     End Sub
 
     ''' <summary>
@@ -28,9 +28,9 @@ Partial Public Class frmManager
     ''' UrlResearch_GetSearchEngineResults_Process_React, once the page has loaded.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_Go()
-        ' InsertToTable stores FilterCount + 1, so the links of page 0 are stored as page 1.
-        FilterCount = _state.SearchPageIndex
-        UrlResearch_Interface_wbResearch_Navigate(_state.SearchEngineUrl & MergeColumns(CInt(_state.SearchKeywordIndex)))
+        ' InsertToTable stores LinksPageIndex + 1, so the links of page 0 are stored as page 1.
+        LinksPageIndex = _state.SearchPageIndex
+        UrlResearch_Interface_wbResearch_Navigate(_state.SearchEngineUrl & SearchKeywords(CInt(_state.SearchKeywordIndex)))
     End Sub
 
     ''' <summary>
@@ -48,13 +48,14 @@ Partial Public Class frmManager
 
     ''' <summary>
     ''' Shows the links found so far and opens the next page, engine or keyword. When the last
-    ''' keyword is done, SearchKeywordIndex has reached MergeCount and the results are selected once.
+    ''' keyword is done, SearchKeywordIndex has reached SearchKeywordCount and the results are
+    ''' selected once.
     ''' </summary>
     Public Sub UrlResearch_GetSearchEngineResults_Process_After()
         UrlResearch_Process_Fill()
         UrlResearch_GetPageResults_Process_IteratePage()
         ' ResearchDoneFlag is reset by Process_Start, so the completion steps run once per search.
-        If _state.SearchKeywordIndex >= MergeCount And _state.ResearchDoneFlag = 0 Then
+        If _state.SearchKeywordIndex >= SearchKeywordCount And _state.ResearchDoneFlag = 0 Then
             _state.ResearchDoneFlag = 1
             UrlResearch_Process_SelectAll(True)
             UrlResearch_Process_Fill()

@@ -5,7 +5,7 @@ Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
     Private commandLabel2 As System.Windows.Forms.Label
-    Private DeleteCount As Long
+    Private UrlGridRowIndex As Long
 
 #Region " UrlType"
 
@@ -285,8 +285,8 @@ Partial Public Class frmManager
 #End Region
 
     Private Sub OnUrlGridRowChanged(sender As Object, e As System.EventArgs) Handles ResultsGrid.Click
-        ' DeleteCount keeps the zero-based index of the current grid row.
-        DeleteCount = GetResultsGrid().CurrentRow.Index
+        ' UrlGridRowIndex keeps the zero-based index of the current grid row.
+        UrlGridRowIndex = GetResultsGrid().CurrentRow.Index
         Url_Process_FillFromGrid()
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class frmManager
     Private previewWebBrowser As WebBrowser
     Private WithEvents refreshCommandButton As Button
     Private mainTabPages As TabControl
-    Private SortKey As String
+    Private ViewMode As String
 
 #Region "UrlResearch - Add Selected"
 
@@ -65,7 +65,7 @@ Partial Public Class frmManager
 #Region "Resize - Resize"
 
     Public Sub UrlResearch_Resize_Process_Initialize()
-        SortKey = strFULL
+        ViewMode = strFULL
     End Sub
     Private Sub OnFormResize(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         UrlResearch_Resize_Process_ViewMode()
@@ -74,12 +74,12 @@ Partial Public Class frmManager
         UrlResearch_Resize_Process_ViewMode()
     End Sub
     ''' <summary>
-    ''' Toggles between full and compact layout. If SortKey is neither value, nothing changes, so
+    ''' Toggles between full and compact layout. If ViewMode is neither value, nothing changes, so
     ''' the Initialize method must have set it first.
     ''' </summary>
     Public Sub UrlResearch_Resize_Process_ViewMode()
-        If SortKey = strFULL Then
-            SortKey = strMINI
+        If ViewMode = strFULL Then
+            ViewMode = strMINI
             ' Compact takes 300 off the width and full adds the same 300 back, so repeated toggles
             ' keep the width stable.
             Me.Width = Me.Width - 300
@@ -122,8 +122,8 @@ Partial Public Class frmManager
             GetHeaderLabel().Visible = False
             GetTotalLabel2().Visible = False
             GetErrorLabel().Visible = False
-        ElseIf SortKey = strMINI Then
-            SortKey = strFULL
+        ElseIf ViewMode = strMINI Then
+            ViewMode = strFULL
             Me.Width = Me.Width + 300
 
             Me.TopMost = False
