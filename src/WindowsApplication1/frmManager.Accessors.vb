@@ -20,7 +20,7 @@ Partial Public Class frmManager
     Friend WithEvents NameTextBox2 As TextBox
     Friend WithEvents NoteLabel2 As Label
     Friend WithEvents RunButton As Button
-    Friend WithEvents SaveCombo2 As ComboBox
+    Friend WithEvents SettingOption1Combo As ComboBox
     Friend WithEvents SearchTextBox2 As TextBox
     Friend WithEvents SortCombo2 As ComboBox
     Friend WithEvents SourceCombo As ComboBox
@@ -183,8 +183,8 @@ Partial Public Class frmManager
     Friend Function GetRunButton() As Button
         Return RunButton
     End Function
-    Friend Function GetSaveButton2() As ComboBox
-        Return SaveCombo2
+    Friend Function GetSettingOption1Combo() As ComboBox
+        Return SettingOption1Combo
     End Function
     Friend Function GetSearchTextBox() As TextBox
         Return SearchTextBox

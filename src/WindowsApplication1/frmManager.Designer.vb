@@ -205,7 +205,7 @@ Partial Class frmManager
         Me.ExpandButton = New System.Windows.Forms.Button()
         Me.BookmarkCheckBox = New System.Windows.Forms.CheckBox()
         Me.FooterLabel2 = New System.Windows.Forms.Label()
-        Me.SaveCombo2 = New System.Windows.Forms.ComboBox()
+        Me.SettingOption1Combo = New System.Windows.Forms.ComboBox()
         Me.SubtitleLabel = New System.Windows.Forms.Label()
         Me.GroupComboBox = New System.Windows.Forms.ComboBox()
         Me.DetailLabel = New System.Windows.Forms.Label()
@@ -819,10 +819,10 @@ Partial Class frmManager
         Me.FooterLabel2.Name = "FooterLabel2"
         Me.FooterLabel2.Size = New System.Drawing.Size(150, 21)
         Me.OptionsTab.Controls.Add(Me.FooterLabel2)
-        Me.SaveCombo2.Location = New System.Drawing.Point(328, 36)
-        Me.SaveCombo2.Name = "SaveCombo2"
-        Me.SaveCombo2.Size = New System.Drawing.Size(150, 21)
-        Me.OptionsTab.Controls.Add(Me.SaveCombo2)
+        Me.SettingOption1Combo.Location = New System.Drawing.Point(328, 36)
+        Me.SettingOption1Combo.Name = "SettingOption1Combo"
+        Me.SettingOption1Combo.Size = New System.Drawing.Size(150, 21)
+        Me.OptionsTab.Controls.Add(Me.SettingOption1Combo)
         Me.SubtitleLabel.Location = New System.Drawing.Point(488, 36)
         Me.SubtitleLabel.Name = "SubtitleLabel"
         Me.SubtitleLabel.Size = New System.Drawing.Size(150, 21)

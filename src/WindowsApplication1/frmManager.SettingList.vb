@@ -19,7 +19,7 @@ Partial Public Class frmManager
         GetDetailLabel().Visible = False
         GetHeaderLabel2().Visible = False
 
-        GetSaveButton2().Visible = False
+        GetSettingOption1Combo().Visible = False
         GetGroupComboBox().Visible = False
 
         GetFilterComboBox().Visible = False
@@ -81,15 +81,15 @@ Partial Public Class frmManager
     End Sub
 
     Public Sub SettingOption_Path_Interface_cmbSettingOption1_Add(ByVal sValue As String)
-        GetSaveButton2().Items.Add(sValue)
+        GetSettingOption1Combo().Items.Add(sValue)
     End Sub
 
     Public Sub SettingOption_Path_Interface_cmbSettingOption1_Fill(ByVal sValue As String)
-        GetSaveButton2().Text = sValue
+        GetSettingOption1Combo().Text = sValue
     End Sub
 
     Public Function SettingOption_Path_Interface_cmbSettingOption1_Get() As String
-        SettingOption_Path_Interface_cmbSettingOption1_Get = Trim(GetSaveButton2().Text)
+        SettingOption_Path_Interface_cmbSettingOption1_Get = Trim(GetSettingOption1Combo().Text)
     End Function
 
     Public Sub SettingOption_Path_Interface_cmbSettingOption2_Add(ByVal sValue As String)
@@ -241,7 +241,7 @@ Partial Public Class frmManager
 
         SettingList__Exclude_Process_Fill()
         GetFooterLabel2().Visible = True
-        GetSaveButton2().Visible = True
+        GetSettingOption1Combo().Visible = True
         GetFooterLabel2().Text = cExclude
 
         GetEntryGrid().Columns(cExclude).Visible = True

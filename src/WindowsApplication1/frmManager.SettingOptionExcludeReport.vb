@@ -86,7 +86,7 @@ Partial Public Class frmManager
         GetDetailLabel().Visible = True
         GetHeaderLabel2().Visible = True
 
-        GetSaveButton2().Visible = True
+        GetSettingOption1Combo().Visible = True
         GetGroupComboBox().Visible = True
         GetFilterComboBox().Visible = True
         GetSortComboBox().Visible = True
